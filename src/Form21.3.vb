@@ -601,50 +601,25 @@ jump1:
         Return Data
     End Function
 
-    Function KakudegKigo2(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
-        'x2 y2 x1 y1の線図
-        Dim kyori As Single
-        Dim kiyori As Single '角度
-        Dim frret As Single '回転角度
-        Dim fr_ As Single '回転角度
-        Dim txn As Integer
-        Dim tyn As Integer
-        Dim frret2 As Single  '一番小さい角度
-        Dim frret3 As Single  '一番大きい角度
-        Dim mystr24 As New System.Drawing.Font("Times New Roman", 24)
 
-        'ついか
-        'x2を中心として後は俺がプラス
-        frret = CSng(Math.Atan2(y1 - y2, x1 - x2) * 180.0 / Math.PI)
-        fr_ = CSng(Math.Atan2(y3 - y2, x3 - x2) * 180.0 / Math.PI)
-        ' Both directions come from Atan2 in -180..180. When they differ by more than 180, adding
-        ' 360 to frret moves their mean onto the interior bisector: -170 and 170 become 190 and
-        ' 170, mean 180.
-        If Math.Abs(fr_ - frret) > 180 Then
-            frret = 360 + frret
-        End If
 
-        If frret > fr_ Then    'frret3 > frret2 
-            frret3 = frret
-            frret2 = fr_
-            kyori = frret - fr_
-        Else
-            frret3 = fr_
-            frret2 = frret
-            kyori = fr_ - frret
-        End If
-        '一番内角座標
-        '60(20,-40)  
-        txn = CInt(x2 - 20 * Math.Cos((frret2 + frret3) / 2 / 180 * Math.PI))
-        tyn = CInt(y2 - 20 * Math.Sin((frret2 + frret3) / 2 / 180 * Math.PI))
-        ' DrawString places the text's top-left corner, so the 15 px shift moves the text back
-        ' over the computed point.
-        g2.DrawString(st, mystr24, Brushes.Black, txn - 15, tyn - 15)
-        mystr24.Dispose()
-
-        kiyori = CSng(Math.Round(Math.Abs(kyori)))
-        Return CInt(kiyori)
+    ' Members of the shared drawing routines in Zukei, on this form's own surfaces.
+    Function Kakudeg2(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
+        Return Zukei.Kakudeg2(g2, x1, y1, x2, y2, x3, y3, hyouji, st, size, kei)
     End Function
-
-
+    Function Kakudeg22(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
+        Return Zukei.Kakudeg22(g22, x1, y1, x2, y2, x3, y3, hyouji, st, size, kei)
+    End Function
+    Function KakudegKigo2(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
+        Return Zukei.KakudegKigo2(g2, x1, y1, x2, y2, x3, y3, st)
+    End Function
+    Function KakudegKigo22(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal st As String) As Integer
+        Return Zukei.KakudegKigo22(g22, x1, y1, x2, y2, x3, y3, st)
+    End Function
+    Function SenNum2(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal us As String, ByVal st As String, ByVal fs As String, ByVal size As Integer, ByVal bai As Integer, ByVal write As Boolean) As Integer
+        Return Zukei.SenNum2(g2, x1, y1, x2, y2, x3, y3, us, st, fs, size, bai, write)
+    End Function
+    Function SenNum22(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal us As String, ByVal st As String, ByVal fs As String, ByVal size As Integer, ByVal bai As Integer, ByVal write As Boolean) As Integer
+        Return Zukei.SenNum22(g22, x1, y1, x2, y2, x3, y3, us, st, fs, size, bai, write)
+    End Function
 End Class

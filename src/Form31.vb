@@ -67,13 +67,6 @@ Partial Public Class Form31
     Friend WithEvents RadioButton1 As RadioButton
     Friend WithEvents PictureBox1 As PictureBox
 
-    ''' <summary>
-    ''' Counts Shift_JIS bytes rather than characters, so full-width Japanese characters count 2 and
-    ''' ASCII counts 1; for example "AB角" gives 4.
-    ''' </summary>
-    Public Shared Function LenB(ByVal stTarget As String) As Integer
-        Return System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(stTarget)
-    End Function
     'Right関数
     Public Shared Function SRight(ByVal stTarget As String, ByVal iLength As Integer) As String
 

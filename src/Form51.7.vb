@@ -1,6 +1,21 @@
 Partial Public Class Form51
     Inherits System.Windows.Forms.Form
 
+    Dim g4c1 As Graphics
+    Dim g4c2 As Graphics
+    Dim g4c3 As Graphics
+    Dim g4k1 As Graphics
+    Dim g4k2 As Graphics
+    Dim g4k3 As Graphics
+    Public img4 As Bitmap
+    Dim g4 As Graphics
+    Public img5 As Bitmap
+    Dim g5, g51, g52, g53 As Graphics
+    Public moniti() As Integer
+    Public monkotas() As String
+    Public mondai() As String
+    Public monstkota() As String
+
     ''' <summary>
     ''' Builds problem 11: a random circle figure with two pairs of equal arcs, plus the fill-in
     ''' proof that △AFE∽△IHD. It fills the shared state (monst, stkota, mkota, itist, miti) that the

@@ -1,0 +1,4 @@
+Public Class Form14
+    Inherits Form
+
+End Class

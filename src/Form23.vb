@@ -1,0 +1,4 @@
+Public Class Form23
+    Inherits Form
+
+End Class

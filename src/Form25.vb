@@ -1,0 +1,4 @@
+Public Class Form25
+    Inherits Form
+
+End Class

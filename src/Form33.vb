@@ -1,0 +1,4 @@
+Public Class Form33
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form34
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form35
+    Inherits Form
+
+End Class

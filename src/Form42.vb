@@ -1,0 +1,4 @@
+Public Class Form42
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form43
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form44
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form45
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form46
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form47
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form52
+    Inherits Form
+
+End Class

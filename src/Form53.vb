@@ -1,0 +1,4 @@
+Public Class Form53
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form54
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form55
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form56
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form64
+    Inherits Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class Form71
+    Inherits Form
+
+End Class

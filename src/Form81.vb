@@ -1,0 +1,4 @@
+Public Class Form81
+    Inherits Form
+
+End Class
