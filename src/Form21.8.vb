@@ -45,6 +45,8 @@ Partial Public Class Form21
     Private g4c1, g4c2, g4c3, g4k1, g4k2, g4k3 As Graphics
     Public img4 As Bitmap
     Public img5 As Bitmap
+    ' The per-slot snapshots that g4c1–3, g4k1–3 and g51–53 draw into, for the sheets of 3題印刷.
+    Public img4c(3), img4k(3), img5n(3) As Bitmap
     Private g5 As Graphics
     Private g51 As Graphics
     Private g52 As Graphics

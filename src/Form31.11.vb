@@ -9,6 +9,8 @@ Partial Public Class Form31
     Dim g4k3 As Graphics
     Public img4 As Bitmap
     Public img5 As Bitmap
+    ' The per-slot snapshots that g4c1–3, g4k1–3 and g51–53 draw into, for the sheets of 3題印刷.
+    Public img4c(3), img4k(3), img5n(3) As Bitmap
     Dim g5 As Graphics
     Dim g51 As Graphics
     Dim g52 As Graphics

@@ -11,6 +11,8 @@ Partial Public Class Form41
     Public img4 As Bitmap
     Dim g4 As Graphics
     Public img5 As Bitmap
+    ' The per-slot snapshots that g4c1–3, g4k1–3 and g51–53 draw into, for the sheets of 3題印刷.
+    Public img4c(3), img4k(3), img5n(3) As Bitmap
     Dim g5, g51, g52, g53 As Graphics
     Public moniti() As Integer
     Public monkotas() As String

@@ -518,4 +518,47 @@ Partial Public Class Form51
             st = st.Remove(0, 1)
         Next
     End Sub
+
+    ''' <summary>
+    ''' Creates what the mon routines, syoki, Gyou2, Gyou23 and 3題印刷 draw with and fill.
+    ''' </summary>
+    Private Sub Form51_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        rnd = New Random()
+        fnt = New Font("ＭＳ 明朝", 18)
+        fnti = New Font("ＭＳ 明朝", 20, FontStyle.Italic)
+        fntcc = New Font("Times New Roman", 18, FontStyle.Italic)
+        fntt = New Font("ＭＳ 明朝", 10)
+        fntc = New Font("Times New Roman", 24)
+        pen1b = New Pen(Color.Black, 2)
+        pen2b = New Pen(Color.Black, 4)
+        img = New Bitmap(1300, 600)
+        g = Graphics.FromImage(img)
+        pic = New Bitmap(600, 600)
+        pg = Graphics.FromImage(pic)
+        img3 = New Bitmap(PictureBox3.Width, PictureBox3.Height)
+        g3 = Graphics.FromImage(img3)
+        g2 = Graphics.FromImage(New Bitmap(600, 600))
+        g22 = Graphics.FromImage(New Bitmap(600, 600))
+        img4 = New Bitmap(600, 600)
+        g4 = Graphics.FromImage(img4)
+        img5 = New Bitmap(1300, 600)
+        g5 = Graphics.FromImage(img5)
+        For k = 1 To 3
+            img4c(k) = New Bitmap(600, 600)
+            img4k(k) = New Bitmap(600, 600)
+            img5n(k) = New Bitmap(1300, 600)
+        Next
+        g4c1 = Graphics.FromImage(img4c(1))
+        g4c2 = Graphics.FromImage(img4c(2))
+        g4c3 = Graphics.FromImage(img4c(3))
+        g4k1 = Graphics.FromImage(img4k(1))
+        g4k2 = Graphics.FromImage(img4k(2))
+        g4k3 = Graphics.FromImage(img4k(3))
+        g51 = Graphics.FromImage(img5n(1))
+        g52 = Graphics.FromImage(img5n(2))
+        g53 = Graphics.FromImage(img5n(3))
+        ReDim monst(20), mkota(20), stkota(20), miti(20), itist(20)
+        ReDim mondai(60), monstkota(60), monkotas(60), moniti(60)
+        syoki()
+    End Sub
 End Class
