@@ -483,4 +483,15 @@ Partial Public Class Form21
         ReDim mondai(60), monstkota(60), monkotas(60), moniti(60)
         syoki()
     End Sub
+
+    ''' <summary>
+    ''' Draws st with this form's own renderer, Gyou2, or Gyou23 when kotae, onto a sheet of 3題印刷
+    ''' in font f instead of onto PictureBox1 or PictureBox3.
+    ''' </summary>
+    Public Sub SheetGyou(sheet As Graphics, f As Font, xx As Integer, yy As Integer, st As String, su As Integer, kotae As Boolean)
+        Dim g0 As Graphics = g, g30 As Graphics = g3, f0 As Font = fnt
+        g = sheet : g3 = sheet : fnt = f
+        If kotae Then Gyou23(xx, yy, st, su) Else Gyou2(xx, yy, st, su)
+        g = g0 : g3 = g30 : fnt = f0
+    End Sub
 End Class
