@@ -17,4 +17,36 @@ Public Class SheetTests
         Next
         f.Close()
     End Sub
+
+    ''' <summary>With 無 each slot holds the prompt without blanks, mondai(20), and no fill-in lines.</summary>
+    <Fact>
+    Public Sub MuGivesThePromptsWithoutBlanks()
+        Dim f = My.Forms.Form31
+        f.Show()
+        f.RadioButton39.Checked = True
+        Click(f, "Button8")
+        Dim sheet = Shown(My.Forms.Form32, "PictureBox1")
+        For k = 0 To 2
+            Assert.True(Inked(sheet, 60, 600 * k, 700, 40))
+            Assert.False(Inked(sheet, 0, 600 * k + 160, 780, 440))
+        Next
+        f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The answer sheet holds each slot's numbered answers, two to a row: 14 for 問1 (seven rows),
+    ''' 7 for 問2 (four rows).
+    ''' </summary>
+    <Fact>
+    Public Sub TheAnswerSheetHoldsTheirAnswers()
+        Dim f = My.Forms.Form21
+        f.Show()
+        Click(f, "Button8")
+        Dim sheet = Shown(My.Forms.Form23, "PictureBox1")
+        Assert.True(Inked(sheet, 60, 60 + 6 * 60, 1200, 40))
+        Assert.False(Inked(sheet, 60, 60 + 7 * 60, 1200, 40))
+        Assert.True(Inked(sheet, 60, 660 + 3 * 60, 1200, 40))
+        Assert.False(Inked(sheet, 60, 660 + 4 * 60, 1200, 40))
+        f.Close()
+    End Sub
 End Class
