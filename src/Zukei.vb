@@ -7,6 +7,40 @@ Imports System.Math
 Module Zukei
 
     ''' <summary>
+    ''' A white surface w by h for the Load of a problem-set form, and gr to draw on it.
+    ''' </summary>
+    Function Gamen(w As Integer, h As Integer, ByRef gr As Graphics) As Bitmap
+        Dim b As New Bitmap(w, h)
+        gr = Graphics.FromImage(b)
+        gr.Clear(Color.White)
+        Return b
+    End Function
+
+    ''' <summary>
+    ''' The fonts and pens of a problem-set form: fnt the text, fnti the $ segments (□ slanted
+    ''' into a parallelogram), fntcc the letters, fntt the small digits, fntc the figure labels and
+    ''' brackets; pen1b the fine lines, pen2b the triangles.
+    ''' </summary>
+    Sub Shotai(ByRef fnt As Font, ByRef fnti As Font, ByRef fntcc As Font, ByRef fntt As Font, ByRef fntc As Font, ByRef pen1b As Pen, ByRef pen2b As Pen)
+        fnt = New Font("ＭＳ 明朝", 18)
+        fnti = New Font("ＭＳ 明朝", 20, FontStyle.Italic)
+        fntcc = New Font("Times New Roman", 18, FontStyle.Italic)
+        fntt = New Font("ＭＳ 明朝", 10)
+        fntc = New Font("Times New Roman", 24)
+        pen1b = New Pen(Color.Black, 2)
+        pen2b = New Pen(Color.Black, 4)
+    End Sub
+
+    ''' <summary>
+    ''' Print slot k of 3題印刷: its snapshots of pic, img4 and img5, and the Graphics that draw them.
+    ''' </summary>
+    Sub Waku(k As Integer, img4c() As Bitmap, img4k() As Bitmap, img5n() As Bitmap, ByRef g4c As Graphics, ByRef g4k As Graphics, ByRef g5n As Graphics)
+        img4c(k) = Gamen(600, 600, g4c)
+        img4k(k) = Gamen(600, 600, g4k)
+        img5n(k) = Gamen(1300, 600, g5n)
+    End Sub
+
+    ''' <summary>
     ''' Counts Shift_JIS bytes rather than characters, so full-width Japanese characters count 2 and
     ''' ASCII counts 1; for example "AB角" gives 4.
     ''' </summary>
