@@ -73,7 +73,7 @@ Module Insatsu
     Sub Miseru(frm As Form, page As Image, print As Boolean)
         Dim box As New PictureBox With {.Name = "PictureBox1", .Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom, .Image = page, .BackColor = Color.White}
         frm.Controls.Add(box)
-        If page IsNot Nothing Then frm.ClientSize = New Size(page.Width \ 2, page.Height \ 2)
+        frm.ClientSize = New Size(page.Width \ 2, page.Height \ 2)
         If Not print Then Return
         Dim doc As New PrintDocument()
         AddHandler doc.PrintPage,
