@@ -1,8 +1,9 @@
 Imports System.Math
 
 ''' <summary>
-''' Geometry routines that every problem-set form calls. Those that draw take the calling form's own
-''' surface first; each form keeps a member of the same name that hands it on.
+''' Geometry routines that every problem-set form calls, and the surfaces, fonts and pens its Load
+''' creates. The routines that draw take the calling form's own surface first; each form keeps a
+''' member of the same name that hands it on.
 ''' </summary>
 Module Zukei
 
