@@ -157,7 +157,7 @@ Partial Public Class Form21
                 g3.DrawString(sss, fnt, Brushes.Black, xx + a + 3, yy)
                 a = a + sss.Length * 16
                 x = x + sss.Length
-                g3.DrawArc(pen1b, a - sss.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
+                g3.DrawArc(pen1b, xx + a - sss.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
 
             ElseIf Strings.Left(st, 1) = "Æ" Then
                 ' The plus is drawn 10 px above the minus to form a ± sign in one 17 px cell.
@@ -215,7 +215,7 @@ Partial Public Class Form21
                         nexx5 = 0
                         For ii = 0 To ssl.Length - 1
                             If ssl.Substring(ii, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, nexx1, yy - 12)
+                                g3.DrawString("√", fnt, Brushes.Black, nexx1 + dd, yy - 12)
                                 nexx3 = nexx1 + 15 + 5
                                 nexx1 = nexx1 + 15 + 2
                                 ' nexx2 = 6 marks a root in the numerator. It widens the bar and
@@ -242,6 +242,10 @@ Partial Public Class Form21
                                 End If
                             End If
                         Next
+                        If nexx2 = 6 Then
+                            If nexx5 = 0 Then nexx5 = nexx1 + 5
+                            g3.DrawLine(pen1b, nexx3 + dd, yy - 11, nexx5 + dd, yy - 11)
+                        End If
                         For ii = 0 To sss.ToString.Length - 1
                             If sss.Substring(ii, 1) >= "a" And sss.Substring(ii, 1) <= "z" Then
                                 g3.DrawString(sss.Substring(ii, 1), fntcc, Brushes.Black, xx + a + 5 + 15 * ii, 23 + yy - 12 - 5 + 2)
@@ -416,6 +420,7 @@ Partial Public Class Form21
             st = st.Remove(0, 1)
         Next
 
+        g1.Dispose() : bm1.Dispose()
     End Sub
 
 End Class

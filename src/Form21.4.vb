@@ -31,7 +31,7 @@ Partial Public Class Form21
         x1 = xx1 : x2 = xx2 : x3 = xx3 : y1 = yy1 : y2 = yy2 : y3 = yy3
         '四角を中央に移動
         ki = 300
-        g2.FillRectangle(Brushes.White, 0, 0, 600, 600)
+        g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
         '外接する四角の中央に図を移動
         p1 = x1
         If p1 < x2 Then p1 = x2
@@ -183,7 +183,7 @@ Partial Public Class Form21
                     py2 = 250 + rnd.Next(0, 12) * 10
                     px3 = 250 + rnd.Next(0, 12) * 10
                     py3 = py2
-                    kx = px1 / bai
+                    kx = px3 / bai
                     ky = (py3 - py1) / bai
                 Loop While kx = ky
             ' Three corners of a square with side px1, with the right angle at the third point.

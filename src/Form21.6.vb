@@ -93,7 +93,7 @@ Partial Public Class Form21
         stkota(4) = "　∠GBA=∠GDF・・・・①"
         stkota(5) = "　対頂角は等しいから　∠AGB=∠FGD・・・・②"
         stkota(6) = "①,②より，２組の角がそれぞれ等しいから"
-        stkota(7) = "　△ABG∽△FDG)・・・・・・(3)"
+        stkota(7) = "　△ABG∽△FDG・・・・・・(3)"
 
         mkota(1) = "△FDG"
         mkota(2) = "錯角"

@@ -319,7 +319,7 @@ Partial Class Form21
         Me.GroupBox4.Size = New System.Drawing.Size(405, 41)
         Me.GroupBox4.TabIndex = 451
         Me.GroupBox4.TabStop = False
-        Me.GroupBox4.Text = "問題3"
+        Me.GroupBox4.Text = "問題2"
         '
         'RadioButton26
         '

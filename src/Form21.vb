@@ -201,7 +201,7 @@ Partial Public Class Form21
                 e = e + s02.Length
                 ' With y pointing down, a sweep from 185° through 355° is the upper half of the
                 ' ellipse, so the arc bows over the run.
-                g.DrawArc(pen1b, d - s02.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
+                g.DrawArc(pen1b, xx + d - s02.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
             ElseIf Strings.Left(st, 1) = "Æ" Then
                 ' "+" drawn 2 px up and "-" drawn 8 px down stack into a ± sign in one 17 px slot.
                 g.DrawString("+", fnt, Brushes.Black, xx + d + 3, yy - 2)
@@ -286,9 +286,8 @@ Partial Public Class Form21
                             End If
                         End If
                     Next u
-                    ' IndexOf must be > 0, so only a √ after the first character gets this
-                    ' overbar.
-                    If s1.IndexOf("√") > 0 Then                                         'ルート以降の文字に下線をつける
+                    ' Any √ in the numerator, the first character included, gets this overbar.
+                    If s1.IndexOf("√") >= 0 Then                                         'ルート以降の文字に下線をつける
                         g.DrawLine(pen1b, dx2 + m, yy - 11, dx2 + m + 15 * dx3 - 7, yy - 11)
                     End If
                     For u = 0 To s2.Length - 1
@@ -438,6 +437,7 @@ Partial Public Class Form21
             End If
             st = st.Remove(0, 1)
         Next c
+        g3.Dispose() : bmp.Dispose()
     End Sub
 
     ''' <summary>

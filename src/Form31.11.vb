@@ -306,9 +306,9 @@ Partial Public Class Form31
                 If Not (.Image Is Nothing) Then
                     ' Passing True keeps the image on the clipboard after the application exits.
                     Clipboard.SetDataObject(.Image, True)
+                    MessageBox.Show("クリックボードにコピーしました。")
                 End If
             End With
-            MessageBox.Show("クリックボードにコピーしました。")
         End If
     End Sub
 End Class

@@ -209,7 +209,7 @@ Partial Public Class Form31
                                                                 ' The arc is the upper half of a 24 by 10 ellipse,
                                                                 ' from 185° to 355° measured clockwise from the x
                                                                 ' axis. It is drawn 2 pixels above the text row.
-                                                                g.DrawArc(pen1b, x - st2.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
+                                                                g.DrawArc(pen1b, xx + x - st2.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
                                                             Else
                                                                 If Microsoft.VisualBasic.Left(st, 1) = "Æ" Then
                                                                     ' A + is drawn 10 pixels above a - to stack them,
@@ -324,7 +324,7 @@ Partial Public Class Form31
                                                                                                         End If
                                                                                                     End If
                                                                                                 Next
-                                                                                                If s.IndexOf("√") > 0 Then
+                                                                                                If s.IndexOf("√") >= 0 Then
                                                                                                     g.DrawLine(pen1b, x3 + j, yy - 11, x3 + j + (15 * kk2) - 7, yy - 11)
                                                                                                 End If
 
@@ -529,6 +529,7 @@ Partial Public Class Form31
             End If
             st = st.Remove(0, 1)
         Next
+        g2.Dispose() : bit.Dispose()
     End Sub
 
 End Class

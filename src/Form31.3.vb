@@ -170,7 +170,7 @@ Partial Public Class Form31
                     nn = nn + wa.Length
                     ' Start 185° with sweep 170° keeps only the upper half of a 24x10 ellipse,
                     ' drawn as a cap over the text.
-                    g3.DrawArc(pen1b, sum - wa.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
+                    g3.DrawArc(pen1b, xx + sum - wa.Length * 8 - 8, yy - 2, 24, 10, 185, 170)
                 ElseIf Strings.Left(st, 1) = "Æ" Then
                     ' The + and - are stacked 10 px apart to form a ±.
                     g3.DrawString("+", fnt, Brushes.Black, xx + sum + 3, yy - 2)
@@ -223,7 +223,7 @@ Partial Public Class Form31
                             lt2 = 0
                             For zz = 0 To mo.Length - 1
                                 If mo.Substring(zz, 1) = "√" Then
-                                    g3.DrawString("√", fnt, Brushes.Black, aaa, yy - 12)
+                                    g3.DrawString("√", fnt, Brushes.Black, aaa + itti, yy - 12)
                                     mu0 = aaa + 15 + 5
                                     aaa = aaa + 15 + 2
                                     ' lt = 6 marks that a root was seen, and mu0 is where its
@@ -254,6 +254,10 @@ Partial Public Class Form31
                                     End If
                                 End If
                             Next
+                            If lt = 6 Then
+                                If lt2 = 0 Then lt2 = aaa + 5
+                                g3.DrawLine(pen1b, mu0 + itti, yy - 11, lt2 + itti, yy - 11)
+                            End If
 
                             For zz = 0 To wa.Length - 1
                                 If wa.Substring(zz, 1) >= "a" And wa.Substring(zz, 1) <= "z" Then
@@ -411,6 +415,7 @@ Partial Public Class Form31
             End If
             st = st.Remove(0, 1)  '文字列を削る
         Next
+        G2.Dispose() : bm.Dispose()
     End Sub
 
 End Class

@@ -517,8 +517,10 @@ Partial Public Class Form31
 
         ' Atan2 gives -180..180. When the rays straddle ±180, adding 360 makes their average point
         ' between them. Example: -170 and 170 become 190 and 170, averaging 180.
-        If Math.Abs(YAKUKAKU - SAKUKAKU) > 180 Then
+        If YAKUKAKU - SAKUKAKU > 180 Then
             SAKUKAKU = 360 + SAKUKAKU
+        ElseIf SAKUKAKU - YAKUKAKU > 180 Then
+            YAKUKAKU = 360 + YAKUKAKU
         End If
 
         If SAKUKAKU > YAKUKAKU Then

@@ -36,7 +36,7 @@ Partial Public Class Form31
         '’†S‚ð{600>600}‚Ì”¼•ª300‚Ì“_‚ki”j‰¼’è‚·‚é(ŽOŠpŒ`‚Ì•’Ê—p)
         tate = 300
 
-        g2.FillRectangle(Brushes.White, 0, 0, 600, 600)
+        g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
         ' ŠO•«‹éŒ`
         max_x = x1 : If max_x < x2 Then max_x = x2
         If max_x < x3 Then max_x = x3

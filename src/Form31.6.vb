@@ -25,7 +25,7 @@ Partial Public Class Form31
         y2 = yy2
         y3 = yy3
         so = 300
-        g2.FillRectangle(Brushes.White, 0, 0, 600, 600)
+        g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
         'X最大.X最小.Y最大,Y最小
         xmax = x1
         If xmax < x2 Then xmax = x2
@@ -171,7 +171,7 @@ Partial Public Class Form31
                     y2 = 250 + rnd.Next(0, 12) * 10
                     x3 = 250 + rnd.Next(0, 12) * 10
                     y3 = y2
-                    kx = x1 / bai
+                    kx = x3 / bai
                     mx = (y3 - y1) / bai
                 Loop Until kx <> mx
             ' Isosceles right triangle: both legs are x1 and the right angle is at vertex 3.

@@ -406,8 +406,8 @@ Partial Public Class Form31
         Dim sy As Integer
         Dim result(2) As Integer
         If x1 = x2 Then
-            sx = cx
-            sy = cy + 100
+            sx = cx + 100
+            sy = cy
         Else
             ' sx is taken from whichever of x1, x2 differs from cx, so in this branch sx never
             ' equals cx. The division needs y2 ≠ y1.

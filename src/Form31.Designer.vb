@@ -319,7 +319,7 @@ Partial Class Form31
         Me.GroupBox4.Size = New System.Drawing.Size(405, 41)
         Me.GroupBox4.TabIndex = 476
         Me.GroupBox4.TabStop = False
-        Me.GroupBox4.Text = "問題3"
+        Me.GroupBox4.Text = "問題2"
         '
         'RadioButton26
         '

@@ -100,6 +100,7 @@ Partial Public Class Form31
         gra5.DrawString("{", fntc, Brushes.Black, 0, 0)
         ' The tile's top-left goes 10 left and 13 up from (xx, yy).
         g3.DrawImage(bmp5, xx - 10, yy - 13, 30, bai)    '主枠
+        gra5.Dispose() : bmp5.Dispose()
     End Sub
     ''' <summary>
     ''' Same bracket as Kakko, but drawn onto g instead of g3.
@@ -110,6 +111,7 @@ Partial Public Class Form31
         gra5.FillRectangle(Brushes.White, 0, 0, 30, 60)
         gra5.DrawString("{", fntc, Brushes.Black, 0, 0)
         g.DrawImage(bmp5, xx - 10, yy - 13, 30, bai)    '主枠
+        gra5.Dispose() : bmp5.Dispose()
     End Sub
 
     ''' <summary>

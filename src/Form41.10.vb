@@ -513,9 +513,9 @@ MessageBox.Show("クリックボードにコピーしますか？",
                 If Not .Image Is Nothing Then
                     ' Passing True keeps the image on the clipboard after the program exits.
                     Clipboard.SetDataObject(.Image, True)
+                    MessageBox.Show("クリックボードにコピーしました。")
                 End If
             End With
-            MessageBox.Show("クリックボードにコピーしました。")
         End If
 
     End Sub

@@ -219,7 +219,7 @@ Partial Public Class Form41
                         phh = 0
                         For www = 0 To s1.Length - 1
                             If s1.Substring(www, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, xk, yy - 12)
+                                g3.DrawString("√", fnt, Brushes.Black, xk + yc, yy - 12)
                                 ' pyy is the x where the root overline starts, and ccc = 6 widens
                                 ' the bar when a root is present. phh shifts the denominator 2 px.
                                 pyy = xk + 15 + 5
@@ -246,6 +246,10 @@ Partial Public Class Form41
                                 If s1.Substring(www, 1) = "+" Or s1.Substring(www, 1) = "-" Then pww = xk + 5 - 14
                             End If
                         Next
+                        If ccc = 6 Then
+                            If pww = 0 Then pww = xk + 5
+                            g3.DrawLine(pen1b, pyy + yc, yy - 11, pww + yc, yy - 11)
+                        End If
                         '下書かれる文字を書く
                         For www = 0 To s2.Length - 1
                             If s2.Substring(www, 1) >= "a" And s2.Substring(www, 1) <= "z" Then
@@ -394,5 +398,6 @@ Partial Public Class Form41
             st = st.Remove(0, 1)
         Next i
 
+        gb.Dispose() : btm.Dispose()
     End Sub
 End Class

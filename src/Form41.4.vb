@@ -44,7 +44,7 @@ Partial Public Class Form41
 
         h = 300
 
-        g2.FillRectangle(Brushes.White, 0, 0, 600, 600)
+        g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
 
         x = x1
         If x < x2 Then x = x2
@@ -228,7 +228,7 @@ Partial Public Class Form41
                     ki3x = 250 + rnd.Next(0, 12) * 10
                     ki3y = ki2y
 
-                    sx1 = ki1x / bai
+                    sx1 = ki3x / bai
                     sx2 = (ki3y - ki1y) / bai
 
                 Loop Until sx1 <> sx2

@@ -344,8 +344,8 @@ Partial Public Class Form41
         Dim tx, ty As Integer
         Dim ans(2) As Integer
         If x1 = x2 Then
-            tx = cx
-            ty = cy + 100
+            tx = cx + 100
+            ty = cy
         Else
             If x1 = cx Then
                 tx = x2

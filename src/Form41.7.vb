@@ -185,7 +185,7 @@ Partial Public Class Form41
         mon(8) = "①.②より，( 9 )等しいから"
         mon(9) = "　( 10 )"
 
-        stkota(2) = "△AFGと△DHGで，"
+        stkota(2) = "△AFGと△DHEで，"
         stkota(3) = "　正三角形の3つの角は等しいから１つの内角は60°"
         stkota(4) = "　　よって，∠FAG=∠HDE・・・・①"
         stkota(5) = "　∠ABC=∠DCEより同位角が等しいから，AB//DC"
@@ -194,7 +194,7 @@ Partial Public Class Form41
         stkota(8) = "①.②より，２組の角がそれぞれ等しいから"
         stkota(9) = "　△AFG∽△DHE"
 
-        mkota(1) = "△DHG"
+        mkota(1) = "△DHE"
         mkota(2) = "60"
         mkota(3) = "∠HDE"
         mkota(4) = "∠DCE"
@@ -269,7 +269,7 @@ Partial Public Class Form41
 
         mon(10) = "問 BC=" & p.ToString & "@cm@,CD=" & q.ToString & "@cm@,AF:FB=" & k1.ToString & ":" & k2.ToString & "のとき，GCの長さとFG:GH:HEの比を求めなさい。"
         stkota(10) = "問 BC=" & p.ToString & "@cm@,CD=" & q.ToString & "@cm@,AF:FB=" & k1.ToString & ":" & k2.ToString & "のとき，GCの長さとFG:GH:HEの比を求めなさい。"
-        stkota(11) = "            GC=" & mkota(11) & "@cm@,  FG:GH:HE=" & cc.ToString & ":" & dd.ToString & ":" & tai.ToString
+        stkota(11) = "            " & Mid(mkota(11), 3) & ",  FG:GH:HE=" & cc.ToString & ":" & dd.ToString & ":" & tai.ToString
 
         g.DrawImage(pic, 850, 0, 450, 450)
 
@@ -569,7 +569,7 @@ Partial Public Class Form41
 
         mon(10) = "問 BC=" & p.ToString & "@cm@,CD=" & q.ToString & "@cm@,AF:FB=" & k1.ToString & ":" & k2.ToString & "のとき，CHの長さとFG:GH:HEの比を求めなさい。"
         stkota(10) = "問 BC=" & p.ToString & "@cm@,CD=" & q.ToString & "@cm@,AF:FB=" & k1.ToString & ":" & k2.ToString & "のとき，CHの長さとFG:GH:HEの比を求めなさい。"
-        stkota(11) = "            CH=" & mkota(11) & "@cm@,  FG:GH:HE=" & cc.ToString & ":" & dd.ToString & ":" & tai.ToString
+        stkota(11) = "            " & Mid(mkota(11), 3) & ",  FG:GH:HE=" & cc.ToString & ":" & dd.ToString & ":" & tai.ToString
 
         g.DrawImage(pic, 850, 0, 450, 450)
 

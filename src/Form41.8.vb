@@ -59,10 +59,10 @@ Partial Public Class Form41
         st(20) = "　頂点Cを共有する正三角形ABC，DCEの頂点B,C,Eが一直線上にあり，辺AB上の点Fと頂点Eを結んだ線分と辺AC,DCとの交点をG,Hとしたとき，△GHCと△EHDが相似であることを証明しなさい。"
         stkota(1) = "　下の文は，頂点Cを共有する正三角形ABC，DCEの頂点B,C,Eが一直線上にあり，辺AB上の点Fと頂点Eを結んだ線分と辺AC,DCとの交点をG,Hとしたとき，△GHCと△EHDが相似であることを証明したものである。(　　)に適語を入れ，問いに答えなさい。"
         st(2) = "△GHCと( 1 )で，" : st(3) = "  ( 2 )は等しいから" : st(4) = "　  ∠GHC=( 3 )・・・・①" : st(5) = "  ∠ACB=( 4 )より( 5 )が等しいから，( 6 )"
-        st(6) = "　平行ならば，( 7 )が等しいから" : st(7) = "　  ∠GCH=( 8 )・・・・②" : st(8) = "①,②より，( 9 )等しいから" : st(9) = "　△GHC∽△EHD"
+        st(6) = "　平行ならば，( 7 )が等しいから" : st(7) = "　  ∠GCH=( 8 )・・・・②" : st(8) = "①,②より，( 9 )等しいから" : st(9) = "　( 10 )"
         stkota(2) = "△GHCと△EHDで，" : stkota(3) = "  対頂角は等しいから" : stkota(4) = "　  ∠GHC=∠EHD・・・・①" : stkota(5) = "  ∠ACB=∠DECより同位角が等しいから，AC//DE"
         stkota(6) = "　平行ならば，錯角が等しいから" : stkota(7) = "　  ∠GCH=∠EDH・・・・②" : stkota(8) = "①,②より，２組の角がそれぞれ等しいから"
-        stkota(9) = "　( 10 )"
+        stkota(9) = "　△GHC∽△EHD"
         mkota(1) = "△EHD" : mkota(2) = "対頂角" : mkota(3) = "∠EHD" : mkota(4) = "∠DEC" : mkota(5) = "同位角" : mkota(6) = "AC//DE" : mkota(7) = "錯角" : mkota(8) = "∠EDH" : mkota(9) = "２組の角がそれぞれ" : mkota(10) = "△GHC∽△EHD"
         ' HD as the fraction ow3/ow4 = CD·((BC+CD)(kq+kp) − BC·kp) / ((BC+CD)(kq+kp)). Example:
         ' BC=4, CD=2 and AF:FB=1:3 give 24/24, so HD=1.
@@ -88,7 +88,7 @@ Partial Public Class Form41
         mkota(12) = "問 FG:GH:HE=" & xd2.ToString & ":" & yd1.ToString & ":" & zd1.ToString
         st(10) = "問 BC=" & xw2.ToString & "@cm@,CD=" & ow2.ToString & "@cm@,AF:FB=" & kq.ToString & ":" & kp.ToString & "のとき，HDの長さとFG:GH:HEの比を求めなさい。"
         stkota(10) = "問 BC=" & xw2.ToString & "@cm@,CD=" & ow2.ToString & "@cm@,AF:FB=" & kq.ToString & ":" & kp.ToString & "のとき，HDの長さとFG:GH:HEの比を求めなさい。"
-        stkota(11) = "            HD=" & mkota(11) & "@cm@,  FG:GH:HE=" & xd2.ToString & ":" & yd1.ToString & ":" & zd1.ToString
+        stkota(11) = "            " & Mid(mkota(11), 3) & ",  FG:GH:HE=" & xd2.ToString & ":" & yd1.ToString & ":" & zd1.ToString
         g.DrawImage(pic, 850, 0, 450, 450) : Gyou2(0, 0, "問", 5)
         Gyou2(20, 0, st(1), 46) : Gyou2(60, 140, st(2), 44) : Gyou2(60, 180, st(3), 44) : Gyou2(60, 220, st(4), 44) : Gyou2(60, 260, st(5), 44)
         Gyou2(60, 300, st(6), 44) : Gyou2(60, 340, st(7), 44) : Gyou2(60, 380, st(8), 44) : Gyou2(60, 420, st(9), 44) : Gyou2(60, 460, st(10), 44)
@@ -136,9 +136,9 @@ Partial Public Class Form41
         pg.DrawString("B", fntc, Brushes.Black, CInt(x(1) - 45), CInt(y(1) - 22)) : pg.DrawString("A", fntc, Brushes.Black, CInt(x(2) - 22), CInt(y(2) - 45)) : pg.DrawString("C", fntc, Brushes.Black, CInt(x(3) - 10), CInt(y(3) + 5))
         pg.DrawString("D", fntc, Brushes.Black, CInt(x(4) + 5), CInt(y(4) - 35)) : pg.DrawString("E", fntc, Brushes.Black, CInt(x(5) - 22), CInt(y(5) + 1))
         pg.DrawString("F", fntc, Brushes.Black, CInt(x(6) - 35), CInt(y(6) - 32))
-        st(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AE×ED=BE×ECであることを証明したものである。(　　)に適語を入れなさい。"
-        st(20) = "　円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AE×ED=BE×ECであることを証明しなさい。"
-        stkota(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AE×ED=BE×ECであることを証明したものである。(　　)に適語を入れなさい。"
+        st(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AE×ED=BE×ECであることを証明したものである。(　　)に適語を入れなさい。"
+        st(20) = "　円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AE×ED=BE×ECであることを証明しなさい。"
+        stkota(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AE×ED=BE×ECであることを証明したものである。(　　)に適語を入れなさい。"
         st(2) = "△AECと( 1 )で" : st(3) = "　共通な角より，( 2 )・・・・①" : st(4) = "　( 3 )に対する( 4 )はすべて等しいから"
         st(5) = "　　( 5 )・・・・②" : st(6) = "①,②より，( 6 )がそれぞれ等しいから" : st(7) = "　( 7 )"
         st(8) = "相似なら対応する辺の( 8 )はすべて等しいから" : st(9) = "　( 9 )" : st(10) = "よって，( 10 )"
@@ -184,9 +184,9 @@ Partial Public Class Form41
         pg.DrawString("B", fntc, Brushes.Black, CInt(x(1) - 45), CInt(y(1) - 22)) : pg.DrawString("A", fntc, Brushes.Black, CInt(x(2) - 22), CInt(y(2) - 45)) : pg.DrawString("C", fntc, Brushes.Black, CInt(x(3) - 10), CInt(y(3) + 5))
         pg.DrawString("D", fntc, Brushes.Black, CInt(x(4) + 5), CInt(y(4) - 35)) : pg.DrawString("E", fntc, Brushes.Black, CInt(x(5) - 22), CInt(y(5) + 1))
         pg.DrawString("F", fntc, Brushes.Black, CInt(x(6) - 35), CInt(y(6) - 32))
-        st(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AF×FC=BF×FDであることを証明したものである。(　　)に適語を入れなさい。"
-        st(20) = "　円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AF×FC=BF×FDであることを証明しなさい。"
-        stkota(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBCの交点をFとしたとき，AF×FC=BF×FDであることを証明したものである。(　　)に適語を入れなさい。"
+        st(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AF×FC=BF×FDであることを証明したものである。(　　)に適語を入れなさい。"
+        st(20) = "　円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AF×FC=BF×FDであることを証明しなさい。"
+        stkota(1) = "　下の文は，円Oの円周上にある点A,Dを結んだ直線と点B,Cを結んだ直線との交点をEとし，線分ACとBDの交点をFとしたとき，AF×FC=BF×FDであることを証明したものである。(　　)に適語を入れなさい。"
         st(2) = "△AFDと( 1 )で" : st(3) = "　( 2 )は等しいから，∠AFD=∠BFC・・・①" : st(4) = "　( 3 )に対する( 4 )はすべて等しいから"
         st(5) = "　　( 5 )・・・・②" : st(6) = "①,②より，( 6 )がそれぞれ等しいから" : st(7) = "　( 7 )"
         st(8) = "相似なら対応する辺の( 8 )はすべて等しいから" : st(9) = "　( 9 )" : st(10) = "よって，( 10 )"

@@ -283,7 +283,7 @@ Partial Class Form41
         Me.GroupBox4.Size = New System.Drawing.Size(405, 41)
         Me.GroupBox4.TabIndex = 501
         Me.GroupBox4.TabStop = False
-        Me.GroupBox4.Text = "問題3"
+        Me.GroupBox4.Text = "問題2"
         'RadioButton26
         Me.RadioButton26.AutoSize = True
         Me.RadioButton26.BackColor = System.Drawing.Color.LavenderBlush

@@ -39,6 +39,7 @@ Partial Public Class Form41
         g.DrawString("{", fntc, Brushes.Black, 0, 0)
         Me.g.DrawImage(bmp, xx - 10, yy - 13, 30, bai)
 
+        g.Dispose() : bmp.Dispose()
     End Sub
 
     Sub Gyou2(xx As Integer, yy As Integer, st As String, su As Integer)
@@ -297,8 +298,8 @@ Partial Public Class Form41
 
                         Next
                         ' The root overline spans 15 px per character from the √ to the end of
-                        ' s, minus 7. It is drawn only when √ is not the first character.
-                        If s.IndexOf("√") > 0 Then
+                        ' s, minus 7.
+                        If s.IndexOf("√") >= 0 Then
                             g.DrawLine(pen1b, xxx + gosa, yy - 11, xxx + gosa + 15 * gg - 7, yy - 11)
                         End If
                         For tt = 0 To t.Length - 1
@@ -457,6 +458,7 @@ Partial Public Class Form41
             End If
             st = st.Remove(0, 1)
         Next
+        g2.Dispose() : bmp.Dispose()
     End Sub
 
     ''' <summary>

@@ -216,7 +216,7 @@ Partial Public Class Form51
                     Dim test3 As Integer = 0
                     For j = 0 To mozi1.Length - 1
                         If mozi1.Substring(j, 1) = "√" Then
-                            g3.DrawString("√", fnt, Brushes.Black, haba, yy - 12)
+                            g3.DrawString("√", fnt, Brushes.Black, haba + sp, yy - 12)
                             yy2 = haba + 15 + 5
                             haba = haba + 15 + 2
                             test = 6
@@ -241,6 +241,10 @@ Partial Public Class Form51
                             End If
                         End If
                     Next
+                    If test = 6 Then
+                        If test3 = 0 Then test3 = haba + 5
+                        g3.DrawLine(pen1b, yy2 + sp, yy - 11, test3 + sp, yy - 11)
+                    End If
 
                     For j = 0 To mozi2.Length - 1
                         If mozi2.Substring(j, 1) >= "a" And mozi2.Substring(j, 1) <= "z" Then
@@ -391,5 +395,6 @@ Partial Public Class Form51
             End If
             st = st.Remove(0, 1)
         Next
+        gmatome.Dispose() : matome.Dispose()
     End Sub
 End Class

@@ -48,7 +48,7 @@ Partial Public Class Form51
 
         kk = 300
 
-        g2.FillRectangle(Brushes.White, 0, 0, 600, 600)
+        g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
 
 
         '<<図面の中心が(300,300)となるように移動>>
@@ -240,7 +240,7 @@ Partial Public Class Form51
 
 
                     '数直線の単位をもとめる
-                    a1 = x1 / bai
+                    a1 = x3 / bai
                     a2 = (y3 - y1) / bai
 
                 Loop Until a1 <> a2

@@ -309,8 +309,8 @@ ByVal xx As Integer, ByVal yy As Integer, ByVal zz As Integer,
         Dim y As Integer
         Dim str(2) As Integer
         If x1 = x2 Then
-            x = cx
-            y = cy + 100
+            x = cx + 100
+            y = cy
         Else
             ' At x = cx the line gives back (cx, cy) itself, so x2 is used to get a distinct
             ' point.

@@ -345,7 +345,7 @@ Partial Public Class Form51
         stkota(3) = "　１つの弧に対する円周角は等しいから,"
         stkota(4) = "　　¢BC¢に対して，∠BAF=∠CDH・・・・①"
         stkota(5) = "　等しい弧に対する円周角は等しいから，"
-        stkota(6) = "　　¢AE¢=¢ED¢より，∠ABC=∠DCH・・・・②"
+        stkota(6) = "　　¢AE¢=¢ED¢より，∠ABF=∠DCH・・・・②"
         stkota(7) = "　①,②より，２組の角がそれぞれ等しいから"
         stkota(8) = "　　△ABF∽△DCH"
         ' Rows 9–12 are blank filler so that every row slot still holds a string.
@@ -357,7 +357,7 @@ Partial Public Class Form51
         mondai(3) = "　( 2 )に対する( 3 )は等しいから,"
         mondai(4) = "　　¢BC¢に対して，∠BAF=( 4 )・・・・①"
         mondai(5) = "　( 5 )に対する円周角は等しいから，"
-        mondai(6) = "　　¢AE¢=¢ED¢より，∠ABC=( 6 )・・・・②"
+        mondai(6) = "　　¢AE¢=¢ED¢より，∠ABF=( 6 )・・・・②"
         mondai(7) = "①,②より，( 7 )が( 8 )等しいから"
         mondai(8) = "　( 9 )"
         mondai(9) = "　　"
@@ -789,10 +789,9 @@ Partial Public Class Form51
                 If Not .Image Is Nothing Then
                     ' True keeps the image on the clipboard after the application exits.
                     Clipboard.SetDataObject(.Image, True)
+                    MessageBox.Show("クリックボードにコピーしました。")
                 End If
             End With
-
-            MessageBox.Show("クリックボードにコピーしました。")
         End If
     End Sub
 End Class

@@ -84,6 +84,7 @@ Partial Public Class Form51
         g2.FillRectangle(Brushes.White, 0, 0, 30, 60)
         g2.DrawString("{", fntc, Brushes.Black, 0, 0)
         g.DrawImage(b, xx - 10, yy - 13, 30, bai)
+        g2.Dispose() : b.Dispose()
     End Sub
     ''' <summary>
     ''' Draws st from (xx, yy) with inline markers and wraps to a line f = 40 px lower once su is
@@ -358,7 +359,7 @@ Partial Public Class Form51
                                 End If
                             End If
                         Next
-                        If 0 < s.IndexOf("√") Then
+                        If 0 <= s.IndexOf("√") Then
                             g.DrawLine(pen1b, x + k, yy - 11, x + k + 15 * y - 7, yy - 11)
                         End If
 
@@ -517,6 +518,7 @@ Partial Public Class Form51
             ' closing marker at the front for this step to drop.
             st = st.Remove(0, 1)
         Next
+        g2.Dispose() : b.Dispose()
     End Sub
 
     ''' <summary>

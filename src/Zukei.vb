@@ -1013,8 +1013,10 @@ Module Zukei
         ' Adding 360 to either bearing moves their mean by 180°, so bearings more than 180 apart
         ' still average to the interior bisector. Example: -170 and 170 become 190 and 170, mean
         ' 180.
-        If Abs(deg3 - deg2) > 180 Then
+        If deg3 - deg2 > 180 Then
             deg2 = 360 + deg2
+        ElseIf deg2 - deg3 > 180 Then
+            deg3 = 360 + deg3
         End If
         If deg2 > deg3 Then
             deg1 = deg2 - deg3
@@ -1055,8 +1057,10 @@ Module Zukei
         ' Both directions come from Atan2 in -180..180. When they differ by more than 180, adding
         ' 360 to frret moves their mean onto the interior bisector: -170 and 170 become 190 and
         ' 170, mean 180.
-        If Math.Abs(fr_ - frret) > 180 Then
+        If fr_ - frret > 180 Then
             frret = 360 + frret
+        ElseIf frret - fr_ > 180 Then
+            fr_ = 360 + fr_
         End If
 
         If frret > fr_ Then    'frret3 > frret2 
