@@ -509,10 +509,9 @@ Partial Public Class Form21
                         Select Case Math.Abs(vect)
                             Case <= 30
                                 bai = bai * 4 / 3
-                                ' When the two raw directions are under 20 degrees apart, the
-                                ' label moves 40 pixels past the arc instead of 20, so it stays
-                                ' clear of the sides.
-                                If Math.Abs(atan2 - atan1) < 20 Then
+                                ' When the angle is under 20 degrees, the label moves 40 pixels
+                                ' past the arc instead of 20, so it stays clear of the sides.
+                                If Math.Abs(vect) < 20 Then
                                     c2 = bai + 40
                                 Else
                                     c2 = bai + 20
@@ -550,7 +549,7 @@ Partial Public Class Form21
                         Select Case Math.Abs(vect)
                             Case <= 30
                                 bai = bai * 4 / 3
-                                If Math.Abs(atan2 - atan1) < 20 Then
+                                If Math.Abs(vect) < 20 Then
                                     c2 = bai + 40
                                 Else
                                     c2 = bai + 20
@@ -573,7 +572,7 @@ Partial Public Class Form21
                     Select Case Math.Abs(vect)
                         Case <= 30
                             bai = bai * 4 / 3
-                            If Math.Abs(atan2 - atan1) < 20 Then
+                            If Math.Abs(vect) < 20 Then
                                 c2 = bai + 40
                             Else
                                 c2 = bai + 20

@@ -489,7 +489,7 @@ Partial Public Class Form31
                         Select Case Math.Abs(sta)
                             Case <= 30
                                 joug = joug * 4 / 3
-                                If Math.Abs(p2 - p1) < 20 Then
+                                If Math.Abs(sta) < 20 Then
                                     p3 = joug + 40
                                 Else
                                     p3 = joug + 20
@@ -530,7 +530,7 @@ Partial Public Class Form31
                         Select Case Math.Abs(sta)
                             Case <= 30
                                 joug = joug * 4 / 3
-                                If Math.Abs(p2 - p1) < 20 Then
+                                If Math.Abs(sta) < 20 Then
                                     p3 = joug + 40
                                 Else
                                     p3 = joug + 20
@@ -553,7 +553,7 @@ Partial Public Class Form31
                     Select Case Math.Abs(sta)
                         Case <= 30
                             joug = joug * 4 / 3
-                            If Math.Abs(p2 - p1) < 20 Then
+                            If Math.Abs(sta) < 20 Then
                                 p3 = joug + 40
                             Else
                                 p3 = joug + 20

@@ -583,7 +583,7 @@ Partial Public Class Form41
                                 hankei = hankei * 4 / 3
                                 ' For a narrow angle the label is placed 40 pixels beyond the arc
                                 ' instead of 20, so it clears both sides.
-                                If Math.Abs(kdo2 - kdo1) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                                If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
                                 g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
                             Case 30 To 50
                                 hankei = hankei - 5
@@ -623,7 +623,7 @@ Partial Public Class Form41
                         Select Case Math.Abs(kousa)
                             Case Is <= 30
                                 hankei = hankei * 4 / 3
-                                If Math.Abs(kdo2 - kdo1) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                                If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
                                 g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
                             Case 30 To 50
                                 hankei = hankei - 5
@@ -645,7 +645,7 @@ Partial Public Class Form41
                     Select Case Math.Abs(kousa)
                         Case Is <= 30
                             hankei = hankei * 4 / 3
-                            If Math.Abs(kdo2 - kdo1) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                            If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
                             g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
                         Case 30 To 50
                             hankei = hankei - 5

@@ -648,7 +648,7 @@ Partial Public Class Form51
                                 r = r * 4 / 3
                                 ' Narrow angles push the text farther from the corner so it clears
                                 ' the arc.
-                                If Abs(ko2 - ko1) < 20 Then
+                                If Abs(k) < 20 Then
                                     r1 = r + 40
                                 Else
                                     r1 = r + 20
@@ -696,7 +696,7 @@ Partial Public Class Form51
                         Select Case Abs(k)
                             Case Is <= 30
                                 r = r * 4 / 3
-                                If Abs(ko2 - ko1) < 20 Then
+                                If Abs(k) < 20 Then
                                     r1 = r + 40
                                 Else
                                     r1 = r + 20
@@ -722,7 +722,7 @@ Partial Public Class Form51
                     Select Case CSng(Abs(k))
                         Case Is <= 30
                             r = r * 4 / 3
-                            If Abs(ko2 - ko1) < 20 Then
+                            If Abs(k) < 20 Then
                                 r1 = r + 40
                             Else
                                 r1 = r + 20

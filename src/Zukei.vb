@@ -139,7 +139,7 @@ Module Zukei
                         Select Case System.Math.Abs(ang)
                             Case Is <= 30
                                 numy = CInt(numy * 4 / 3)
-                                If System.Math.Abs(ang2 - ang1) < 20 Then
+                                If System.Math.Abs(ang) < 20 Then
                                     numx = numy + 40
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
@@ -178,7 +178,7 @@ Module Zukei
                         Select Case System.Math.Abs(ang)
                             Case Is <= 30
                                 numy = CInt(numy * 4 / 3)
-                                If System.Math.Abs(ang2 - ang1) < 20 Then
+                                If System.Math.Abs(ang) < 20 Then
                                     numx = numy + 40
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
@@ -202,7 +202,7 @@ Module Zukei
                     Select Case System.Math.Abs(ang)
                         Case Is <= 30
                             numy = CInt(numy * 4 / 3)
-                            If System.Math.Abs(ang2 - ang1) < 20 Then
+                            If System.Math.Abs(ang) < 20 Then
                                 numx = numy + 40
                             Else
                                 numx = numy + 20
@@ -899,7 +899,7 @@ Module Zukei
                         Select Case Abs(deg1)
                             Case Is <= 30 '30“x“à
                                 sen = CInt(sen * 4 / 3)
-                                If Abs(deg3 - deg2) < 20 Then
+                                If Abs(deg1) < 20 Then
                                     haba = sen + 40
                                 Else
                                     haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
@@ -940,7 +940,7 @@ Module Zukei
                         Select Case Abs(deg1)
                             Case Is <= 30 '30“x“à
                                 sen = CInt(sen * 4 / 3)
-                                If Abs(deg3 - deg2) < 20 Then
+                                If Abs(deg1) < 20 Then
                                     haba = sen + 40
                                 Else
                                     haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
@@ -963,7 +963,7 @@ Module Zukei
                     Select Case Abs(deg1)
                         Case Is <= 30 '30“x“à
                             sen = CInt(sen * 4 / 3)
-                            If Abs(deg3 - deg2) < 20 Then
+                            If Abs(deg1) < 20 Then
                                 haba = sen + 40
                             Else
                                 haba = sen + 20
