@@ -23,7 +23,7 @@ Partial Public Class Form31
         Dim ke As Integer
         Dim x, y, max_x, min_x, max_y, min_y, center_x, center_y As Integer
         Dim tate As Integer
-        Dim x11, y11, x22, y22, x33, y33 As Integer ' •âê³Œã
+        Dim x11, y11, x22, y22, x33, y33 As Integer ' 補正後
         Dim haba, strha As Integer
         Dim tx, ty As Integer
 
@@ -33,11 +33,11 @@ Partial Public Class Form31
         x1 = xx1 : x2 = xx2 : x3 = xx3
         y1 = yy1 : y2 = yy2 : y3 = yy3
 
-        '’†S‚ð{600>600}‚Ì”¼•ª300‚Ì“_‚ki”j‰¼’è‚·‚é(ŽOŠpŒ`‚Ì•’Ê—p)
+        '中心を600×600の半分、300の点と仮定する(三角形の普通用)
         tate = 300
 
         g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
-        ' ŠO•«‹éŒ`
+        ' 外接矩形
         max_x = x1 : If max_x < x2 Then max_x = x2
         If max_x < x3 Then max_x = x3
         min_x = x1 : If min_x > x2 Then min_x = x2
@@ -47,7 +47,7 @@ Partial Public Class Form31
         min_y = y1 : If min_y > y2 Then min_y = y2
         If min_y > y3 Then min_y = y3
 
-        '’†S“_
+        '中心点
         center_x = CInt((max_x - min_x) / 2)
         center_y = CInt((max_y - min_y) / 2)
         x1 = tate + x1 - center_x - min_x
@@ -58,7 +58,7 @@ Partial Public Class Form31
         y3 = tate + y3 - center_y - min_y
 
         Dim attenx(6) As Integer
-        '------‰æ“™‚Ì–‚ð‰ñ“]‚³‚ê‚é-----------
+        '------点を回転させる-----------
         tate = 300
         ' kai True rotates by an degrees about (300,300), clockwise on screen. kai False reflects
         ' across a line through the centre at an/2 degrees; with an 0 the figure flips vertically.
@@ -85,7 +85,7 @@ Partial Public Class Form31
         x3 = x33
         y3 = y33
 
-        '--------------¬•ªü--------------
+        '--------------線分--------------
         senhombun = ""
         If sen = 0 Then
             senhombun = "real2"
@@ -93,11 +93,11 @@ Partial Public Class Form31
             senhombun = "real1"
         End If
 
-        '%%%%%%%%%´°‚©‚ç%%%%%%%%%%%%%%%%
+        '%%%%%%%%%描画%%%%%%%%%%%%%%%%
         tate = 300
         ' Rotation moves the bounding box, so the points are centred again before drawing.
         g22.FillRectangle(Brushes.White, 0, 0, 600, 600)
-        ' ŠO•«‹éŒ`
+        ' 外接矩形
         max_x = x1 : If max_x < x2 Then max_x = x2
         If max_x < x3 Then max_x = x3
         min_x = x1 : If min_x > x2 Then min_x = x2
@@ -107,7 +107,7 @@ Partial Public Class Form31
         min_y = y1 : If min_y > y2 Then min_y = y2
         If min_y > y3 Then min_y = y3
 
-        '’†S“_
+        '中心点
         center_x = CInt((max_x - min_x) / 2)
         center_y = CInt((max_y - min_y) / 2)
         x1 = tate + x1 - center_x - min_x
@@ -126,12 +126,12 @@ Partial Public Class Form31
         ke = CInt(Math.Sqrt((x3 - x1) ^ 2 + (y3 - y1) ^ 2))
         ke = CInt(Math.Sqrt((x2 - x1) ^ 2 + (y2 - y1) ^ 2))
 
-        'Šp‚É•‚ð•t‚¯‚é
+        '角に記号を付ける
         KakudegKigo22(x1, y1, x2, y2, x3, y3, st2)
         KakudegKigo22(x3, y3, x1, y1, x2, y2, st1)
         KakudegKigo22(x2, y2, x3, y3, x1, y1, st3)
 
-        'ŠpŒvŽZ
+        '角計算
         kyori(2) = Kakudeg22(x1, y1, x2, y2, x3, y3, 1, kyori(2).ToString + "°", 24, False)
         kyori(1) = Kakudeg22(x3, y3, x1, y1, x2, y2, 1, kyori(1).ToString + "°", 24, False)
         kyori(3) = Kakudeg22(x1, y1, x3, y3, x2, y2, 1, kyori(3).ToString + "°", 24, False)

@@ -752,7 +752,7 @@ Module Zukei
             tenkanri2 = CSng(Sqrt((x3 - tx) * (x3 - tx) + (y3 - ty) * (y3 - ty)))
         End If
 
-        '’֕t•¶Žš--------------------------
+        '回転文字--------------------------
         img = New Bitmap(1, 1)
         g = Graphics.FromImage(img)
         ' Measuring needs a Graphics before the label bitmap's size is known, so a 1x1 bitmap
@@ -778,7 +778,7 @@ Module Zukei
         center_x = CInt((px2 + px3) / 2)
         center_y = CInt((py2 + py3) / 2)
 
-        '’I“_
+        '中心からのずれ
         center_x = center_x - tx
         center_y = center_y - ty
 
@@ -866,13 +866,13 @@ Module Zukei
                     ' second.
                     Select Case Abs(deg1)
 
-                        Case Is <= 30 '30“x“à
+                        Case Is <= 30 '30度以内
                             sen = CInt(sen * 4 / 3)
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                        Case 30 To 50 '30`50“x
+                        Case 30 To 50 '30～50度
                             sen = sen - 5
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                        Case Is >= 50 '50“x`
+                        Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
                     End Select
@@ -897,22 +897,22 @@ Module Zukei
                         g22.DrawLine(pen, kx2, ky2, kx1, ky1)
                     Else
                         Select Case Abs(deg1)
-                            Case Is <= 30 '30“x“à
+                            Case Is <= 30 '30度以内
                                 sen = CInt(sen * 4 / 3)
                                 If Abs(deg1) < 20 Then
                                     haba = sen + 40
                                 Else
-                                    haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
+                                    haba = sen + 20 + (size - 18) * 2
                                 End If
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                            Case 30 To 50 '30`50“x
+                            Case 30 To 50 '30～50度
                                 sen = sen - 5
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                                haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
-                            Case Is >= 50 '50“x`
+                                haba = sen + 20 + (size - 18) * 2
+                            Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                                haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
+                                haba = sen + 20 + (size - 18) * 2
                         End Select
                         ' The label sits on the bisector, haba from the vertex. Subtracting
                         ' kankakux and kankakuy moves DrawString's top-left corner back toward
@@ -938,22 +938,22 @@ Module Zukei
 
                     Else
                         Select Case Abs(deg1)
-                            Case Is <= 30 '30“x“à
+                            Case Is <= 30 '30度以内
                                 sen = CInt(sen * 4 / 3)
                                 If Abs(deg1) < 20 Then
                                     haba = sen + 40
                                 Else
-                                    haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
+                                    haba = sen + 20 + (size - 18) * 2
                                 End If
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                            Case 30 To 50 '30`50“x
+                            Case 30 To 50 '30～50度
                                 sen = sen - 5
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                                haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
-                            Case Is >= 50 '50“x`
+                                haba = sen + 20 + (size - 18) * 2
+                            Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
                                 g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                                haba = sen + 20 + (size - 18) * 2 '’Ç‰Á
+                                haba = sen + 20 + (size - 18) * 2
                         End Select
                         X11 = CInt(x2 + haba * Cos((deg4 + deg1 / 2) / 180 * Math.PI))
                         Y11 = CInt(y2 + haba * Sin((deg4 + deg1 / 2) / 180 * Math.PI))
@@ -961,7 +961,7 @@ Module Zukei
                     End If
                 Case 3
                     Select Case Abs(deg1)
-                        Case Is <= 30 '30“x“à
+                        Case Is <= 30 '30度以内
                             sen = CInt(sen * 4 / 3)
                             If Abs(deg1) < 20 Then
                                 haba = sen + 40
@@ -969,11 +969,11 @@ Module Zukei
                                 haba = sen + 20
                             End If
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
-                        Case 30 To 50 '30`50“x
+                        Case 30 To 50 '30～50度
                             sen = sen - 5
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
                             haba = sen + 20
-                        Case Is >= 50 '50“x`
+                        Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
                             g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
                             haba = sen + 20
