@@ -433,7 +433,7 @@ Partial Public Class Form21
         Dim fnt2 As New Font("ＭＳ Ｐゴシック", 18)
         Dim fnt As New Font("times New Roman", 24, FontStyle.Italic)
 
-        Dim atan1, atan2, kyori, shitenddy, shitend, p1, p2, vect As Single
+        Dim atan1, atan2, kyori, shitenddy, p1, p2, vect As Single
         Dim sx, sy, ax, ay, c2 As Integer
         Dim tbai, bai As Integer
         tbai = 1
@@ -462,16 +462,14 @@ Partial Public Class Form21
         End If
         ' Keeps the sweep under 180 so the arc marks the inner angle. Example: directions 350 and
         ' 10 give vect 340, which becomes 20 with p1 = -10, so the arc runs from -10 through 0 to
-        ' 10. The p1 = p2 line is overwritten by the next one.
+        ' 10.
         If vect > 180 Then
             vect = 360 - vect
-            p1 = p2
             p1 = p2 - 360
             p2 = p1
         End If
         ' With kei False nothing is drawn, and the call only measures the angle.
         If kei = True Then
-            st = st
             Select Case hyouji
                 Case < 0
                 Case 0 '角度の弧を描く
@@ -531,7 +529,6 @@ Partial Public Class Form21
                         g.DrawString(st & "°", fnt2, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 2 '大きさを記述（与えられた文字列のまま書く）
-                    st = st
                     Dim c0, bx, by, ex, ey As Integer
                     ' Here the mark is chosen only when the given text is exactly "90"; "90°" gets
                     ' an arc and its text instead.
@@ -587,7 +584,6 @@ Partial Public Class Form21
                             g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
                             c2 = bai + 20
                     End Select
-                    st = st
                     ' The symbol sits 5 pixels closer to the vertex than the labels in the other
                     ' modes. It is offset up and to the left so the text sits around that point.
                     ax = x2 + (c2 - 5) * Math.Cos(((p1 + vect / 2) / 180 * Math.PI))
@@ -601,8 +597,7 @@ Partial Public Class Form21
         fnt.Dispose()
         ' The angle is rounded to a whole degree from 0 to 180. Math.Round rounds halves to even,
         ' so 90.5 becomes 90.
-        shitend = Math.Round(Math.Abs(vect))
-        Return shitend
+        Return Math.Round(Math.Abs(vect))
     End Function
 #End Region
 

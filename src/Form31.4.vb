@@ -506,7 +506,6 @@ Partial Public Class Form31
     ''' </summary>
     Public Function KakudegKigo2(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
         'x1,y1...点,x2,y2...中心,x3.y3...点
-        Dim KakudegSingle As Single
         Dim SAKUKAKU As Single, YAKUKAKU As Single
         Dim X As Single, Y As Single
         Dim font1 As New Font("Times New Roman", 24)
@@ -538,8 +537,7 @@ Partial Public Class Form31
         '記号書き込み
         g2.DrawString(st, font1, Brushes.Black, AjustX - 15, AjustY - 15)
         font1.Dispose()
-        KakudegSingle = Math.Round(Math.Abs(Len))
-        Return KakudegSingle
+        Return Math.Round(Math.Abs(Len))
 
     End Function
     ' Members of the shared drawing routines in Zukei, on this form's own surfaces.

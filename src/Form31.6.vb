@@ -412,7 +412,7 @@ Partial Public Class Form31
     ''' (x1,y1) and (x3,y3). Returns the angle in whole degrees, 0 to 180.
     ''' </summary>
     Function Kakudeg(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, hyouji As Integer, st As String, kei As Boolean) As Integer
-        Dim p1!, p2!, sta!, hk!, kp1!, kp2!, kakudo!
+        Dim p1!, p2!, sta!, hk!, kp1!, kp2!
         Dim yp1 As Integer
         Dim yp2 As Integer
         Dim yp3 As Integer
@@ -446,7 +446,6 @@ Partial Public Class Form31
         ' sta becomes 20 and the arc starts at hk = -10, covering 350 to 10 across 0.
         If sta > 180 Then
             sta = 360 - sta
-            hk = kp2
             hk = kp1 - 360
             kp1 = kp2
         End If
@@ -578,8 +577,7 @@ Partial Public Class Form31
         font1.Dispose()
         font2.Dispose()
         ' Math.Round rounds halves to even, so 44.5 degrees returns 44.
-        kakudo = Math.Round(Math.Abs(sta))
-        Return kakudo
+        Return Math.Round(Math.Abs(sta))
     End Function
 
 End Class

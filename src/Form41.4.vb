@@ -541,7 +541,7 @@ Partial Public Class Form41
         ' Everything after Then on this line runs only for a reflex result. The sweep becomes 360
         ' - kousa and the arc starts at the larger direction minus 360. Example: directions 10 and
         ' 350 give kousa 340, which becomes a 20° sweep starting at -10.
-        If kousa > 180 Then kousa = 360 - kousa : xx1 = yy1 : xx1 = xx2 - 360 : xx2 = yy1
+        If kousa > 180 Then kousa = 360 - kousa : xx1 = xx2 - 360 : xx2 = yy1
         If kei = True Then
             st1 = st
             Select Case hyouji

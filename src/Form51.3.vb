@@ -587,7 +587,6 @@ Partial Public Class Form51
         ' Example: ko1 = 350 and ko2 = 20 give k = 330, so the arc starts at -10 and sweeps 30.
         If k > 180 Then
             k = 360 - k
-            ko = ka
             ko = ka - 360
             ka = ko
         End If

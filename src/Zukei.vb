@@ -55,7 +55,7 @@ Module Zukei
     ''' with computed degrees, 2 with st, 3 with st in italic; 1 and 2 draw a corner mark at 90.
     ''' </summary>
     Public Function Kakudeg2(ByVal g2 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
-        Dim ang1, ang2, ang, st1, st2, ans, ans1 As Single
+        Dim ang1, ang2, ang, st1, st2 As Single
         Dim stx, sty, xx, yy, xxx, xxxx, numx, numy, gao, mas As Integer
         Dim scst As String
 
@@ -94,9 +94,7 @@ Module Zukei
         ' direction minus 360. Example: directions 350 and 10 give a sweep of 20 starting at -10.
         If ang > 180 Then
             ang = 360 - ang
-            st1 = ans
             st1 = st2 - 360
-            st2 = ans
         End If
         If kei = True Then
             scst = st
@@ -228,8 +226,7 @@ Module Zukei
         f.Dispose()
         f2.Dispose()
         ' Returned whether or not anything was drawn, so kei False serves as a pure measurement.
-        ans1 = CSng(System.Math.Round(System.Math.Abs(ang)))
-        Return CInt(ans1)
+        Return CInt(System.Math.Round(System.Math.Abs(ang)))
     End Function
 
     ''' <summary>
@@ -808,7 +805,7 @@ Module Zukei
     ''' with st in italic. At 90, 1 and 2 draw a right-angle mark instead.
     ''' </summary>
     Public Function Kakudeg22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
-        Dim deg1, deg2, deg3, deg4, deg5, dd As Single
+        Dim deg1, deg2, deg3, deg4, deg5 As Single
         Dim tate As String
         Dim kakukei As Integer
         Dim kx1, ky1, kx2, ky2, kx3, ky3 As Integer
@@ -848,9 +845,7 @@ Module Zukei
         ' deg1 becomes 20, starting at -10.
         If deg1 > 180 Then
             deg1 = 360 - deg1
-            deg4 = 0
             deg4 = deg5 - 360
-            deg5 = 0
         End If
 
         If kei = True Then
@@ -990,8 +985,7 @@ Module Zukei
         fon.Dispose()
         fon2.Dispose()
 
-        dd = CSng(Round(Abs(deg1)))
-        Return CInt(dd)
+        Return CInt(Round(Abs(deg1)))
 
     End Function
 
@@ -999,7 +993,7 @@ Module Zukei
     ''' Writes st 20 px from the vertex (x2,y2), on the side opposite the angle's bisector.
     ''' </summary>
     Public Function KakudegKigo22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal st As String) As Integer
-        Dim deg1, deg2, deg3, deg4, deg5, dd As Single
+        Dim deg1, deg2, deg3, deg4, deg5 As Single
         Dim tate As String
         Dim kakukei As Integer
         Dim X11, Y11 As Integer
@@ -1033,15 +1027,13 @@ Module Zukei
         g22.DrawString(st, fon, Brushes.Black, X11 - 15, Y11 - 15)
         fon.Dispose()
 
-        dd = CSng(Round(Abs(deg1)))
-        Return CInt(dd)
+        Return CInt(Round(Abs(deg1)))
 
     End Function
 
     Public Function KakudegKigo2(ByVal g2 As Graphics, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
         'x2 y2 x1 y1の線図
         Dim kyori As Single
-        Dim kiyori As Single '角度
         Dim frret As Single '回転角度
         Dim fr_ As Single '回転角度
         Dim txn As Integer
@@ -1081,7 +1073,6 @@ Module Zukei
         g2.DrawString(st, mystr24, Brushes.Black, txn - 15, tyn - 15)
         mystr24.Dispose()
 
-        kiyori = CSng(Math.Round(Math.Abs(kyori)))
-        Return CInt(kiyori)
+        Return CInt(Math.Round(Math.Abs(kyori)))
     End Function
 End Module
