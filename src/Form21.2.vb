@@ -189,7 +189,7 @@ Partial Public Class Form21
                 sss = Strings.Left(st, ixm)
                 st = st.Remove(0, ixm) & "                                    　" & " "
                 Dim dd, kk As Integer
-                Dim nexx1, nexx2, nexx3, nexx4, nexx5, nexx6 As Integer
+                Dim bunsiX, ruutoHaba, bouHajime, bunboZure, bouOwari, bunsiOwari As Integer
 
                 a += 2
                 ' A numerator of "0" is drawn as a plain 0. A denominator of "1" draws only the
@@ -207,44 +207,44 @@ Partial Public Class Form21
                         ' This centres the shorter numerator at half of a 14 px cell per missing
                         ' character. For example, numerator "3" over "12" gives dd = 7.
                         dd = (sss.ToString.Length - ssl.ToString.Length) * 7
-                        nexx1 = xx + a + 5
-                        nexx2 = 0
-                        nexx3 = 0
-                        nexx6 = 0
-                        nexx4 = 0
-                        nexx5 = 0
+                        bunsiX = xx + a + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bunsiOwari = 0
+                        bunboZure = 0
+                        bouOwari = 0
                         For ii = 0 To ssl.Length - 1
                             If ssl.Substring(ii, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, nexx1 + dd, yy - 12)
-                                nexx3 = nexx1 + 15 + 5
-                                nexx1 = nexx1 + 15 + 2
-                                ' nexx2 = 6 marks a root in the numerator. It widens the bar and
-                                ' the advance by 6 px, and nexx4 moves the denominator 2 px right.
-                                nexx2 = 6
-                                nexx4 = 2
+                                g3.DrawString("√", fnt, Brushes.Black, bunsiX + dd, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ' ruutoHaba = 6 marks a root in the numerator. It widens the bar and
+                                ' the advance by 6 px, and bunboZure moves the denominator 2 px right.
+                                ruutoHaba = 6
+                                bunboZure = 2
                             ElseIf ssl.Substring(ii, 1) = "Æ" Then
-                                g3.DrawString("+", fnt, Brushes.Black, nexx1 + dd, yy - 14)
-                                g3.DrawString("-", fnt, Brushes.Black, nexx1 + dd, yy - 4)
-                                nexx1 = nexx1 + 14
+                                g3.DrawString("+", fnt, Brushes.Black, bunsiX + dd, yy - 14)
+                                g3.DrawString("-", fnt, Brushes.Black, bunsiX + dd, yy - 4)
+                                bunsiX = bunsiX + 14
                             ElseIf ssl.Substring(ii, 1) = "^" Then
-                                g3.DrawString("2", fntt, Brushes.Black, nexx1 + dd + 4, yy - 12 + 2)
-                                nexx1 = nexx1 + 10
+                                g3.DrawString("2", fntt, Brushes.Black, bunsiX + dd + 4, yy - 12 + 2)
+                                bunsiX = bunsiX + 10
                             ElseIf ssl.Substring(ii, 1) >= "a" And ssl.Substring(ii, 1) <= "z" Then
-                                g3.DrawString(ssl.Substring(ii, 1), fntcc, Brushes.Black, nexx1 + dd, yy - 12 - 5 + 2)
-                                nexx1 = nexx1 + 14
+                                g3.DrawString(ssl.Substring(ii, 1), fntcc, Brushes.Black, bunsiX + dd, yy - 12 - 5 + 2)
+                                bunsiX = bunsiX + 14
                             Else
-                                g3.DrawString(ssl.Substring(ii, 1), fnt, Brushes.Black, nexx1 + dd, yy - 12)
-                                nexx1 = nexx1 + 14
+                                g3.DrawString(ssl.Substring(ii, 1), fnt, Brushes.Black, bunsiX + dd, yy - 12)
+                                bunsiX = bunsiX + 14
                             End If
-                            If nexx2 = 6 Then
+                            If ruutoHaba = 6 Then
                                 If ssl.Substring(ii, 1) = "+" Or ssl.Substring(ii, 1) = "-" Then
-                                    nexx5 = nexx1 + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
                         Next
-                        If nexx2 = 6 Then
-                            If nexx5 = 0 Then nexx5 = nexx1 + 5
-                            g3.DrawLine(pen1b, nexx3 + dd, yy - 11, nexx5 + dd, yy - 11)
+                        If ruutoHaba = 6 Then
+                            If bouOwari = 0 Then bouOwari = bunsiX + 5
+                            g3.DrawLine(pen1b, bouHajime + dd, yy - 11, bouOwari + dd, yy - 11)
                         End If
                         For ii = 0 To sss.ToString.Length - 1
                             If sss.Substring(ii, 1) >= "a" And sss.Substring(ii, 1) <= "z" Then
@@ -290,82 +290,82 @@ Partial Public Class Form21
                     Else
                         ' Here dd shifts the shorter denominator instead of the numerator.
                         dd = (ssl.ToString.Length - sss.ToString.Length) * 7
-                        nexx1 = xx + a + 5
-                        nexx2 = 0
-                        nexx3 = 0
-                        nexx6 = 0
-                        nexx4 = 0
-                        nexx5 = 0
+                        bunsiX = xx + a + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bunsiOwari = 0
+                        bunboZure = 0
+                        bouOwari = 0
                         For ii = 0 To ssl.Length - 1
                             If ssl.Substring(ii, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, nexx1, yy - 12)
-                                nexx3 = nexx1 + 15 + 5
-                                nexx1 = nexx1 + 15 + 2
-                                nexx2 = 6
-                                nexx4 = 2
+                                g3.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ruutoHaba = 6
+                                bunboZure = 2
                             Else
                                 If ssl.Substring(ii, 1) = "Æ" Then
-                                    g3.DrawString("+", fnt, Brushes.Black, nexx1, yy - 14)
-                                    g3.DrawString("-", fnt, Brushes.Black, nexx1, yy - 4)
-                                    nexx1 = nexx1 + 14
+                                    g3.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                                    g3.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                                    bunsiX = bunsiX + 14
                                 Else
                                     If ssl.Substring(ii, 1) = "^" Then
-                                        g3.DrawString("2", fntt, Brushes.Black, nexx1 + 4, yy - 12)
-                                        nexx1 = nexx1 + 10
+                                        g3.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                                        bunsiX = bunsiX + 10
                                     Else
                                         If ssl.Substring(ii, 1) >= "a" And ssl.Substring(ii, 1) <= "z" Then
 
-                                            g3.DrawString(ssl.Substring(ii, 1), fntcc, Brushes.Black, nexx1, yy - 12 - 5 + 2)
+                                            g3.DrawString(ssl.Substring(ii, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5 + 2)
                                         Else
-                                            g3.DrawString(ssl.Substring(ii, 1), fnt, Brushes.Black, nexx1, yy - 12)
+                                            g3.DrawString(ssl.Substring(ii, 1), fnt, Brushes.Black, bunsiX, yy - 12)
                                         End If
-                                        nexx1 = nexx1 + 14
+                                        bunsiX = bunsiX + 14
                                     End If
                                 End If
                             End If
-                            ' nexx5 ends the root's overline at the last + or - sign, 5 px into
+                            ' bouOwari ends the root's overline at the last + or - sign, 5 px into
                             ' that sign's cell.
-                            If nexx2 = 6 Then
+                            If ruutoHaba = 6 Then
                                 If ssl.Substring(ii, 1) = "+" Or ssl.Substring(ii, 1) = "-" Then
-                                    nexx5 = nexx1 + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
                         Next
-                        If nexx2 = 6 Then
-                            nexx6 = nexx1 + 5
-                            ' For example, "√3+1" starting at s puts nexx3 at s+20, nexx5 at s+36
-                            ' and nexx6 at s+64. The overline therefore covers only "3", from s+20
+                        If ruutoHaba = 6 Then
+                            bunsiOwari = bunsiX + 5
+                            ' For example, "√3+1" starting at s puts bouHajime at s+20, bouOwari at s+36
+                            ' and bunsiOwari at s+64. The overline therefore covers only "3", from s+20
                             ' to s+36.
-                            If nexx6 > nexx5 And nexx5 > 0 Then
-                                g3.DrawLine(pen1b, nexx3, yy - 11, nexx5, yy - 11)
+                            If bunsiOwari > bouOwari And bouOwari > 0 Then
+                                g3.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                             Else
-                                g3.DrawLine(pen1b, nexx3, yy - 11, nexx6, yy - 11)
+                                g3.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                             End If
                         End If
                         For ii = 0 To sss.ToString.Length - 1
                             If sss.Substring(ii, 1) >= "a" And sss.Substring(ii, 1) <= "z" Then
-                                g3.DrawString(sss.Substring(ii, 1), fntcc, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 12 - 5 + 2)
+                                g3.DrawString(sss.Substring(ii, 1), fntcc, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 12 - 5 + 2)
 
                             Else
                                 If sss.Substring(ii, 1) = "^" Then
-                                    g3.DrawString("2", fntt, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 12 + 2)
+                                    g3.DrawString("2", fntt, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 12 + 2)
                                 Else
                                     If sss.Substring(ii, 1) = "ß" Then
-                                        g3.DrawString("√", fnt, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 8)
+                                        g3.DrawString("√", fnt, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 8)
                                         c2 = True
-                                        g3.DrawLine(pen1b, xx + a + 15 + dd + nexx4 + 15 * (ii + 1), 25 + yy - 9, xx + a + 15 + dd + nexx4 + 15 * (ii + 1) + 10, 25 + yy - 9)
+                                        g3.DrawLine(pen1b, xx + a + 15 + dd + bunboZure + 15 * (ii + 1), 25 + yy - 9, xx + a + 15 + dd + bunboZure + 15 * (ii + 1) + 10, 25 + yy - 9)
 
                                     Else
                                         If sss.Substring(ii, 1) = "á" Then
-                                            g3.DrawString("√", fnt, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 8)
+                                            g3.DrawString("√", fnt, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 8)
                                             c2 = True
-                                            g3.DrawLine(pen1b, xx + a + 15 + dd + nexx4 + 15 * (ii + 1), 25 + yy - 9, xx + a + 15 + dd + nexx4 + 15 * (ii + 1) + 25, 25 + yy - 9)
+                                            g3.DrawLine(pen1b, xx + a + 15 + dd + bunboZure + 15 * (ii + 1), 25 + yy - 9, xx + a + 15 + dd + bunboZure + 15 * (ii + 1) + 25, 25 + yy - 9)
                                         Else
                                             If c2 = False Then
-                                                g3.DrawString(sss.Substring(ii, 1), fnt, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 12)
+                                                g3.DrawString(sss.Substring(ii, 1), fnt, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 12)
 
                                             Else
-                                                g3.DrawString(sss.Substring(ii, 1), fnt, Brushes.Black, xx + a + 5 + dd + nexx4 + 15 * ii, 23 + yy - 8)
+                                                g3.DrawString(sss.Substring(ii, 1), fnt, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 8)
 
                                             End If
                                         End If
@@ -376,8 +376,8 @@ Partial Public Class Form21
                         ' For example, numerator "12" over "5" gives kk = 33, a bar from xx+a+5 to
                         ' xx+a+40, and an advance of 40 px, or 46 with a root.
                         kk = ssl.ToString.Length * 14 + 5
-                        g3.DrawLine(pen1b, xx + a + 5, 25 + yy - 12, xx + a + kk + 7 + nexx2, 25 + yy - 12)
-                        a = a + kk + 7 + 5 + nexx2 - 5
+                        g3.DrawLine(pen1b, xx + a + 5, 25 + yy - 12, xx + a + kk + 7 + ruutoHaba, 25 + yy - 12)
+                        a = a + kk + 7 + 5 + ruutoHaba - 5
                         x = x + ssl.ToString.Length + 1
                     End If
                 End If

@@ -51,12 +51,12 @@ Partial Public Class Form21
         Dim j As Integer
         Dim k As Integer
         Dim m As Integer
-        Dim n As Integer
-        Dim o As Integer
-        Dim p As Integer
-        Dim q As Integer
-        Dim r As Integer
-        Dim pm As Integer
+        Dim bunboZure As Integer
+        Dim bunsiX As Integer
+        Dim ruutoHaba As Integer
+        Dim bouHajime As Integer
+        Dim bunsiOwari As Integer
+        Dim bouOwari As Integer
         Dim dx3 As Integer
         Dim dx4 As Integer
         Dim dr As Boolean = False
@@ -247,42 +247,42 @@ Partial Public Class Form21
                     ' Centres a short numerator over a longer denominator: numerator "3" over "12"
                     ' gives m = 7 px.
                     m = (s2.ToString.Length - s1.ToString.Length) * 7           'ずれ幅
-                    o = xx + d + 5                                               'ルート開始位置
-                    p = 0
-                    q = 0
-                    r = 0
-                    n = 0
-                    pm = 0
+                    bunsiX = xx + d + 5                                               'ルート開始位置
+                    ruutoHaba = 0
+                    bouHajime = 0
+                    bunsiOwari = 0
+                    bunboZure = 0
+                    bouOwari = 0
                     For u = 0 To s1.Length - 1
                         If s1.Substring(u, 1) = "√" Then
-                            g.DrawString("√", fnt, Brushes.Black, o + m, yy - 12)
-                            q = o + 15 + 5
-                            o = o + 15 + 2
-                            p = 6
-                            n = 2
-                            dx2 = o
+                            g.DrawString("√", fnt, Brushes.Black, bunsiX + m, yy - 12)
+                            bouHajime = bunsiX + 15 + 5
+                            bunsiX = bunsiX + 15 + 2
+                            ruutoHaba = 6
+                            bunboZure = 2
+                            dx2 = bunsiX
                             ' Counts the characters from the √ to the end of the numerator. For
                             ' "2√3" this is 2, giving a 23 px overbar.
                             dx3 = s1.Length - s1.IndexOf("√")        'ルート数
                         ElseIf s1.Substring(u, 1) = "Æ" Then
-                            g.DrawString("+", fnt, Brushes.Black, o + m, yy - 14)
-                            g.DrawString("-", fnt, Brushes.Black, o + m, yy - 4)
-                            o = o + 14
+                            g.DrawString("+", fnt, Brushes.Black, bunsiX + m, yy - 14)
+                            g.DrawString("-", fnt, Brushes.Black, bunsiX + m, yy - 4)
+                            bunsiX = bunsiX + 14
                         ElseIf s1.Substring(u, 1) = "^" Then
-                            g.DrawString("2", fntt, Brushes.Black, o + m + 4, yy - 12)
-                            o = o + 10
+                            g.DrawString("2", fntt, Brushes.Black, bunsiX + m + 4, yy - 12)
+                            bunsiX = bunsiX + 10
                         Else
                             If s1.Substring(u, 1) >= "a" And s1.Substring(u, 1) <= "z" Then
-                                g.DrawString(s1.Substring(u, 1), fntcc, Brushes.Black, o + m, yy - 12 - 5 + 2)
+                                g.DrawString(s1.Substring(u, 1), fntcc, Brushes.Black, bunsiX + m, yy - 12 - 5 + 2)
                             Else
-                                g.DrawString(s1.Substring(u, 1), fnt, Brushes.Black, o + m, yy - 12)
+                                g.DrawString(s1.Substring(u, 1), fnt, Brushes.Black, bunsiX + m, yy - 12)
                             End If
-                            o = o + 14
+                            bunsiX = bunsiX + 14
                         End If
-                        ' pm keeps the last "+" or "-" after the √, placed 5 px into that sign.
-                        If p = 6 Then
+                        ' bouOwari keeps the last "+" or "-" after the √, placed 5 px into that sign.
+                        If ruutoHaba = 6 Then
                             If s1.Substring(u, 1) = "+" Or s1.Substring(u, 1) = "-" Then
-                                pm = o + 5 - 14
+                                bouOwari = bunsiX + 5 - 14
                             End If
                         End If
                     Next u
@@ -325,81 +325,81 @@ Partial Public Class Form21
                     d = d + j + 7 + 5
                     e = e + s2.ToString.Length + 1
                 Else
-                    ' Here the denominator is shifted instead, and n adds 2 px more when the
+                    ' Here the denominator is shifted instead, and bunboZure adds 2 px more when the
                     ' numerator holds a root.
                     m = (s1.ToString.Length - s2.ToString.Length) * 7           'ずれ幅
-                    o = xx + d + 5                                               'ルート開始位置
-                    p = 0
-                    q = 0
-                    r = 0
-                    n = 0
-                    pm = 0
+                    bunsiX = xx + d + 5                                               'ルート開始位置
+                    ruutoHaba = 0
+                    bouHajime = 0
+                    bunsiOwari = 0
+                    bunboZure = 0
+                    bouOwari = 0
                     For u = 0 To s1.Length - 1
                         If s1.Substring(u, 1) = "√" Then
-                            g.DrawString("√", fnt, Brushes.Black, o, yy - 12)
-                            q = o + 15 + 5
-                            o = o + 15 + 2
-                            p = 6
-                            n = 2
+                            g.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                            bouHajime = bunsiX + 15 + 5
+                            bunsiX = bunsiX + 15 + 2
+                            ruutoHaba = 6
+                            bunboZure = 2
                         ElseIf s1.Substring(u, 1) = "Æ" Then
-                            g.DrawString("+", fnt, Brushes.Black, o, yy - 14)
-                            g.DrawString("-", fnt, Brushes.Black, o, yy - 4)
-                            o = o + 14
+                            g.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                            g.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                            bunsiX = bunsiX + 14
                         ElseIf s1.Substring(u, 1) = "^" Then
-                            g.DrawString("2", fntt, Brushes.Black, o + 4, yy - 12)
-                            o = o + 10
+                            g.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                            bunsiX = bunsiX + 10
                         Else
                             If s1.Substring(u, 1) >= "a" And s1.Substring(u, 1) <= "z" Then
-                                g.DrawString(s1.Substring(u, 1), fntcc, Brushes.Black, o, yy - 12 - 5)
+                                g.DrawString(s1.Substring(u, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5)
                             Else
-                                g.DrawString(s1.Substring(u, 1), fnt, Brushes.Black, o, yy - 12)
+                                g.DrawString(s1.Substring(u, 1), fnt, Brushes.Black, bunsiX, yy - 12)
                             End If
-                            o = o + 14
+                            bunsiX = bunsiX + 14
                         End If
-                        If p = 6 Then
+                        If ruutoHaba = 6 Then
                             If s1.Substring(u, 1) = "+" Or s1.Substring(u, 1) = "-" Then
-                                pm = o + 5 - 14
+                                bouOwari = bunsiX + 5 - 14
                             End If
                         End If
                     Next u
-                    ' The overbar runs from just past the √ to pm, or to the end of the numerator
+                    ' The overbar runs from just past the √ to bouOwari, or to the end of the numerator
                     ' when no sign was recorded.
-                    If p = 6 Then                                                       'ルートに下線をつける
-                        r = o + 5
-                        If r > pm And pm > 0 Then
-                            g.DrawLine(pen1b, q, yy - 11, pm, yy - 11)
+                    If ruutoHaba = 6 Then                                                       'ルートに下線をつける
+                        bunsiOwari = bunsiX + 5
+                        If bunsiOwari > bouOwari And bouOwari > 0 Then
+                            g.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                         Else
-                            g.DrawLine(pen1b, q, yy - 11, r, yy - 11)
+                            g.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                         End If
                     End If
                     For u = 0 To s2.Length - 1
                         If s2.Substring(u, 1) >= "a" And s2.Substring(u, 1) <= "z" Then
-                            g.DrawString(s2.Substring(u, 1), fntcc, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 12 - 5 + 2)
+                            g.DrawString(s2.Substring(u, 1), fntcc, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 12 - 5 + 2)
                         Else
                             If s2.Substring(u, 1) = "^" Then
-                                g.DrawString("2", fntt, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 12 + 2)
+                                g.DrawString("2", fntt, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 12 + 2)
                             ElseIf s2.Substring(u, 1) = "ß" Then                         'ルート小戻し
-                                g.DrawString("√", fnt, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 8)
                                 dr = True
-                                g.DrawLine(pen1b, xx + d + 15 + m + n + 15 * (u + 1), 25 + yy - 9, xx + d + 15 + m + n + 15 * (u + 1) + 10, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + d + 15 + m + bunboZure + 15 * (u + 1), 25 + yy - 9, xx + d + 15 + m + bunboZure + 15 * (u + 1) + 10, 25 + yy - 9)
                             ElseIf s2.Substring(u, 1) = "á" Then                         'ルート大戻し
-                                g.DrawString("√", fnt, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 8)
                                 dr = True
-                                g.DrawLine(pen1b, xx + d + 15 + m + n + 15 * (u + 1), 25 + yy - 9, xx + d + 15 + m + n + 15 * (u + 1) + 25, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + d + 15 + m + bunboZure + 15 * (u + 1), 25 + yy - 9, xx + d + 15 + m + bunboZure + 15 * (u + 1) + 25, 25 + yy - 9)
                             Else
                                 If dr = False Then
-                                    g.DrawString(s2.Substring(u, 1), fnt, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 12)
+                                    g.DrawString(s2.Substring(u, 1), fnt, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 12)
                                 Else
-                                    g.DrawString(s2.Substring(u, 1), fnt, Brushes.Black, xx + d + 5 + m + n + 15 * u, 23 + yy - 8)
+                                    g.DrawString(s2.Substring(u, 1), fnt, Brushes.Black, xx + d + 5 + m + bunboZure + 15 * u, 23 + yy - 8)
                                 End If
                             End If
                         End If
                     Next
                     ' The numerator width is used the same way. Three characters give j = 47, and
-                    ' d grows by 54 plus p, where p is 6 when a root is present.
+                    ' d grows by 54 plus ruutoHaba, where ruutoHaba is 6 when a root is present.
                     j = s1.ToString.Length * 14 + 5                                                                      '上段文字列数
-                    g.DrawLine(pen1b, xx + d + 5, 25 + yy - 12, xx + d + j + 7 + p, 25 + yy - 12)          '下段文字に下線をつける
-                    d = d + j + 7 + 5 + p - 5
+                    g.DrawLine(pen1b, xx + d + 5, 25 + yy - 12, xx + d + j + 7 + ruutoHaba, 25 + yy - 12)          '下段文字に下線をつける
+                    d = d + j + 7 + 5 + ruutoHaba - 5
                     e = e + s1.ToString.Length + 1
                 End If
             Else

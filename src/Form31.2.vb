@@ -20,13 +20,13 @@ Partial Public Class Form31
     ''' </summary>
     Public Sub Gyou2(ByVal xx As Integer, ByVal yy As Integer, ByVal st As String, ByVal su As Integer)
         Dim st2, s, t, u, v As String
-        Dim i, j, k, l, m, x, y, zz, h As Integer
+        Dim i, j, bouOwari, bunsiX, ruutoHaba, x, y, zz, h As Integer
         Dim b1 As Boolean
-        Dim a, b As Integer
+        Dim a, bunboZure As Integer
         ' This scratch bitmap holds the tall brackets and is reused on every bracket marker.
         Dim bit As Bitmap = New Bitmap(50, 100)
         Dim g2 As Graphics = Graphics.FromImage(bit)
-        Dim x3, x4, y2, kk2 As Integer
+        Dim x3, bunsiOwari, y2, kk2 As Integer
         b1 = False
         y = 40
         ' Numerators and raised digits are drawn 12 pixels above the row, so starting the row 12
@@ -277,23 +277,23 @@ Partial Public Class Form31
                                                                                                 ' denominator "12" shifts right by 7. The numerator
                                                                                                 ' is drawn 12 pixels above yy, the denominator 11
                                                                                                 ' below, and the bar 13 below.
-                                                                                                l = xx + x + 5
-                                                                                                m = 0
+                                                                                                bunsiX = xx + x + 5
+                                                                                                ruutoHaba = 0
                                                                                                 a = 0
-                                                                                                x4 = 0
-                                                                                                b = 0
-                                                                                                k = 0
-                                                                                                ' Numerator characters advance l by their own
+                                                                                                bunsiOwari = 0
+                                                                                                bunboZure = 0
+                                                                                                bouOwari = 0
+                                                                                                ' Numerator characters advance bunsiX by their own
                                                                                                 ' widths: 17 for √, 14 for ± and ordinary
-                                                                                                ' characters, and 10 for ^. l already includes xx.
+                                                                                                ' characters, and 10 for ^. bunsiX already includes xx.
                                                                                                 For n = 0 To s.Length - 1
                                                                                                     If s.Substring(n, 1) = "√" Then
-                                                                                                        g.DrawString("√", fnt, Brushes.Black, l + j, yy - 12)
-                                                                                                        a = l + 15 + 5
-                                                                                                        l += 15 + 2
-                                                                                                        m = 6
-                                                                                                        b = 2
-                                                                                                        x3 = l
+                                                                                                        g.DrawString("√", fnt, Brushes.Black, bunsiX + j, yy - 12)
+                                                                                                        a = bunsiX + 15 + 5
+                                                                                                        bunsiX += 15 + 2
+                                                                                                        ruutoHaba = 6
+                                                                                                        bunboZure = 2
+                                                                                                        x3 = bunsiX
                                                                                                         ' kk2 is the number of characters from √ to the end
                                                                                                         ' of the numerator. The overline spans 15 pixels per
                                                                                                         ' such character less 7, so √3 gives kk2 = 2 and a
@@ -301,26 +301,26 @@ Partial Public Class Form31
                                                                                                         kk2 = s.Length - s.IndexOf("√")
                                                                                                     Else
                                                                                                         If s.Substring(n, 1) = "Æ" Then
-                                                                                                            g.DrawString("+", fnt, Brushes.Black, l + j, yy - 14)
-                                                                                                            g.DrawString("-", fnt, Brushes.Black, l + j, yy - 4)
-                                                                                                            l += 14
+                                                                                                            g.DrawString("+", fnt, Brushes.Black, bunsiX + j, yy - 14)
+                                                                                                            g.DrawString("-", fnt, Brushes.Black, bunsiX + j, yy - 4)
+                                                                                                            bunsiX += 14
                                                                                                         Else
                                                                                                             If s.Substring(n, 1) = "^" Then
-                                                                                                                g.DrawString("2", fntt, Brushes.Black, l + j + 4, yy - 12)
-                                                                                                                l += 10
+                                                                                                                g.DrawString("2", fntt, Brushes.Black, bunsiX + j + 4, yy - 12)
+                                                                                                                bunsiX += 10
                                                                                                             Else
                                                                                                                 If s.Substring(n, 1) >= "a" And s.Substring(n, 1) <= "z" Then
-                                                                                                                    g.DrawString(s.Substring(n, 1), fntcc, Brushes.Black, l + j, yy - 12 - 5 + 2)
+                                                                                                                    g.DrawString(s.Substring(n, 1), fntcc, Brushes.Black, bunsiX + j, yy - 12 - 5 + 2)
                                                                                                                 Else
-                                                                                                                    g.DrawString(s.Substring(n, 1), fnt, Brushes.Black, l + j, yy - 12)
+                                                                                                                    g.DrawString(s.Substring(n, 1), fnt, Brushes.Black, bunsiX + j, yy - 12)
                                                                                                                 End If
-                                                                                                                l += 14
+                                                                                                                bunsiX += 14
                                                                                                             End If
                                                                                                         End If
                                                                                                     End If
-                                                                                                    If m = 6 Then
+                                                                                                    If ruutoHaba = 6 Then
                                                                                                         If s.Substring(n, 1) = "+" Or s.Substring(n, 1) = "-" Then
-                                                                                                            k = l + 5 - 14
+                                                                                                            bouOwari = bunsiX + 5 - 14
                                                                                                         End If
                                                                                                     End If
                                                                                                 Next
@@ -376,86 +376,86 @@ Partial Public Class Form31
                                                                                             Else
                                                                                                 '分子の方が長い
                                                                                                 j = (s.ToString.Length - t.ToString.Length) * 7
-                                                                                                l = xx + x + 5
-                                                                                                m = 0
+                                                                                                bunsiX = xx + x + 5
+                                                                                                ruutoHaba = 0
                                                                                                 a = 0
-                                                                                                x4 = 0
-                                                                                                b = 0
-                                                                                                k = 0
+                                                                                                bunsiOwari = 0
+                                                                                                bunboZure = 0
+                                                                                                bouOwari = 0
                                                                                                 For n = 0 To s.Length - 1
                                                                                                     If s.Substring(n, 1) = "√" Then
-                                                                                                        g.DrawString("√", fnt, Brushes.Black, l, yy - 12)
-                                                                                                        a = l + 15 + 5
-                                                                                                        l += 15 + 2
-                                                                                                        ' m = 6 widens the fraction bar and the advance by 6
-                                                                                                        ' pixels. b = 2 shifts the denominator right by 2 to
+                                                                                                        g.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                                                                                        a = bunsiX + 15 + 5
+                                                                                                        bunsiX += 15 + 2
+                                                                                                        ' ruutoHaba = 6 widens the fraction bar and the advance by 6
+                                                                                                        ' pixels. bunboZure = 2 shifts the denominator right by 2 to
                                                                                                         ' clear the root sign.
-                                                                                                        m = 6
-                                                                                                        b = 2
+                                                                                                        ruutoHaba = 6
+                                                                                                        bunboZure = 2
                                                                                                     Else
                                                                                                         If s.Substring(n, 1) = "Æ" Then
-                                                                                                            g.DrawString("+", fnt, Brushes.Black, l, yy - 14)
-                                                                                                            g.DrawString("-", fnt, Brushes.Black, l, yy - 4)
-                                                                                                            l += 14
+                                                                                                            g.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                                                                                                            g.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                                                                                                            bunsiX += 14
                                                                                                         Else
                                                                                                             If s.Substring(n, 1) = "^" Then
-                                                                                                                g.DrawString("2", fntt, Brushes.Black, l + 4, yy - 12)
-                                                                                                                l += 10
+                                                                                                                g.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                                                                                                                bunsiX += 10
                                                                                                             Else
                                                                                                                 If s.Substring(n, 1) >= "a" And s.Substring(n, 1) <= "z" Then
-                                                                                                                    g.DrawString(s.Substring(n, 1), fntcc, Brushes.Black, l, yy - 12 - 5)
+                                                                                                                    g.DrawString(s.Substring(n, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5)
                                                                                                                 Else
-                                                                                                                    g.DrawString(s.Substring(n, 1), fnt, Brushes.Black, l, yy - 12)
+                                                                                                                    g.DrawString(s.Substring(n, 1), fnt, Brushes.Black, bunsiX, yy - 12)
                                                                                                                 End If
-                                                                                                                l += 14
+                                                                                                                bunsiX += 14
                                                                                                             End If
                                                                                                         End If
                                                                                                     End If
-                                                                                                    ' After a √, k records the left edge of the last +
+                                                                                                    ' After a √, bouOwari records the left edge of the last +
                                                                                                     ' or - in the numerator, and the overline below
                                                                                                     ' stops there.
-                                                                                                    If m = 6 Then
+                                                                                                    If ruutoHaba = 6 Then
                                                                                                         If s.Substring(n, 1) = "+" Or s.Substring(n, 1) = "-" Then
-                                                                                                            k = l + 5 - 14
+                                                                                                            bouOwari = bunsiX + 5 - 14
                                                                                                         End If
                                                                                                     End If
                                                                                                 Next
-                                                                                                If m = 6 Then
-                                                                                                    x4 = l + 5
-                                                                                                    ' k stays 0 when no + or - follows the root, so the
-                                                                                                    ' overline then runs to x4, 5 pixels past the last
+                                                                                                If ruutoHaba = 6 Then
+                                                                                                    bunsiOwari = bunsiX + 5
+                                                                                                    ' bouOwari stays 0 when no + or - follows the root, so the
+                                                                                                    ' overline then runs to bunsiOwari, 5 pixels past the last
                                                                                                     ' character.
-                                                                                                    If x4 > k And k > 0 Then
-                                                                                                        g.DrawLine(pen1b, a, yy - 11, k, yy - 11)
+                                                                                                    If bunsiOwari > bouOwari And bouOwari > 0 Then
+                                                                                                        g.DrawLine(pen1b, a, yy - 11, bouOwari, yy - 11)
                                                                                                     Else
-                                                                                                        g.DrawLine(pen1b, a, yy - 11, x4, yy - 11)
+                                                                                                        g.DrawLine(pen1b, a, yy - 11, bunsiOwari, yy - 11)
                                                                                                     End If
                                                                                                 End If
 
                                                                                                 ' Here the denominator is shifted by j to centre it
-                                                                                                ' under the longer numerator. It moves b pixels
+                                                                                                ' under the longer numerator. It moves bunboZure pixels
                                                                                                 ' further when the numerator holds a root.
                                                                                                 For n = 0 To t.Length - 1
                                                                                                     If t.Substring(n, 1) >= "a" And t.Substring(n, 1) <= "z" Then
-                                                                                                        g.DrawString(t.Substring(n, 1), fntcc, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 12 - 5 + 2)
+                                                                                                        g.DrawString(t.Substring(n, 1), fntcc, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 12 - 5 + 2)
                                                                                                     Else
                                                                                                         If t.Substring(n, 1) = "^" Then
-                                                                                                            g.DrawString("2", fntt, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 12 + 2)
+                                                                                                            g.DrawString("2", fntt, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 12 + 2)
                                                                                                         Else
                                                                                                             If t.Substring(n, 1) = "ß" Then
-                                                                                                                g.DrawString("√", fnt, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 8)
+                                                                                                                g.DrawString("√", fnt, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 8)
                                                                                                                 b1 = True
-                                                                                                                g.DrawLine(pen1b, xx + x + 15 + j + b + (15 * (n + 1)), 25 + yy - 9, xx + x + 15 + j + b + (15 * (n + 1)) + 10, 25 + yy - 9)
+                                                                                                                g.DrawLine(pen1b, xx + x + 15 + j + bunboZure + (15 * (n + 1)), 25 + yy - 9, xx + x + 15 + j + bunboZure + (15 * (n + 1)) + 10, 25 + yy - 9)
                                                                                                             Else
                                                                                                                 If t.Substring(n, 1) = "á" Then
-                                                                                                                    g.DrawString("√", fnt, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 8)
+                                                                                                                    g.DrawString("√", fnt, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 8)
                                                                                                                     b1 = True
-                                                                                                                    g.DrawLine(pen1b, xx + x + 15 + j + b + (15 * (n + 1)), 25 + yy - 9, xx + x + 15 + j + b + (15 * (n + 1)) + 25, 25 + yy - 9)
+                                                                                                                    g.DrawLine(pen1b, xx + x + 15 + j + bunboZure + (15 * (n + 1)), 25 + yy - 9, xx + x + 15 + j + bunboZure + (15 * (n + 1)) + 25, 25 + yy - 9)
                                                                                                                 Else
                                                                                                                     If b1 = False Then
-                                                                                                                        g.DrawString(t.Substring(n, 1), fnt, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 12)
+                                                                                                                        g.DrawString(t.Substring(n, 1), fnt, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 12)
                                                                                                                     Else
-                                                                                                                        g.DrawString(t.Substring(n, 1), fnt, Brushes.Black, xx + x + 5 + j + b + (15 * n), 23 + yy - 8)
+                                                                                                                        g.DrawString(t.Substring(n, 1), fnt, Brushes.Black, xx + x + 5 + j + bunboZure + (15 * n), 23 + yy - 8)
                                                                                                                     End If
                                                                                                                 End If
                                                                                                             End If
@@ -468,8 +468,8 @@ Partial Public Class Form31
                                                                                                 ' x, and x advances 40. zz counts the longer part
                                                                                                 ' plus one.
                                                                                                 h = s.ToString.Length * 14 + 5
-                                                                                                g.DrawLine(pen1b, xx + x + 5, 25 + yy - 12, xx + x + h + 7 + m, 25 + yy - 12)
-                                                                                                x += h + 7 + 5 + m - 5          ''・・・3/2該当
+                                                                                                g.DrawLine(pen1b, xx + x + 5, 25 + yy - 12, xx + x + h + 7 + ruutoHaba, 25 + yy - 12)
+                                                                                                x += h + 7 + 5 + ruutoHaba - 5          ''・・・3/2該当
                                                                                                 zz += s.ToString.Length + 1
                                                                                             End If
 

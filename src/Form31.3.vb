@@ -17,15 +17,15 @@ Partial Public Class Form31
         Dim bm As New Bitmap(50, 100)
         Dim G2 As Graphics = Graphics.FromImage(bm)
         Dim moji As Integer, zz As Integer
-        Dim mu0 As Integer
-        Dim w2 As Integer
+        Dim bouHajime As Integer
+        Dim bunsiOwari As Integer
         Dim w5 As Integer
         Dim i As Integer
         Dim mx As Integer
         Dim juu As Boolean
-        Dim lt As Integer
-        Dim lt2 As Integer
-        Dim aaa As Integer
+        Dim ruutoHaba As Integer
+        Dim bouOwari As Integer
+        Dim bunsiX As Integer
         Dim itt As Integer
         Dim sum1 As Integer
         Dim memo As String
@@ -215,48 +215,48 @@ Partial Public Class Form31
                             ' centres the shorter line. For example, mo "3" and wa "12x" give itti
                             ' = 14.
                             itti = (wa.ToString.Length - mo.ToString.Length) * 7
-                            aaa = xx + sum + 5
-                            lt = 0
-                            mu0 = 0
-                            w2 = 0
+                            bunsiX = xx + sum + 5
+                            ruutoHaba = 0
+                            bouHajime = 0
+                            bunsiOwari = 0
                             w5 = 0
-                            lt2 = 0
+                            bouOwari = 0
                             For zz = 0 To mo.Length - 1
                                 If mo.Substring(zz, 1) = "√" Then
-                                    g3.DrawString("√", fnt, Brushes.Black, aaa + itti, yy - 12)
-                                    mu0 = aaa + 15 + 5
-                                    aaa = aaa + 15 + 2
-                                    ' lt = 6 marks that a root was seen, and mu0 is where its
+                                    g3.DrawString("√", fnt, Brushes.Black, bunsiX + itti, yy - 12)
+                                    bouHajime = bunsiX + 15 + 5
+                                    bunsiX = bunsiX + 15 + 2
+                                    ' ruutoHaba = 6 marks that a root was seen, and bouHajime is where its
                                     ' overline starts.
-                                    lt = 6
+                                    ruutoHaba = 6
                                     w5 = 2
                                 ElseIf mo.Substring(zz, 1) = "Æ" Then
-                                    g3.DrawString("+", fnt, Brushes.Black, aaa + itti, yy - 14)
-                                    g3.DrawString("-", fnt, Brushes.Black, aaa + itti, yy - 4)
-                                    aaa = aaa + 14
+                                    g3.DrawString("+", fnt, Brushes.Black, bunsiX + itti, yy - 14)
+                                    g3.DrawString("-", fnt, Brushes.Black, bunsiX + itti, yy - 4)
+                                    bunsiX = bunsiX + 14
                                 ElseIf mo.Substring(zz, 1) = "^" Then
-                                    g3.DrawString("2", fntt, Brushes.Black, aaa + itti + 4, yy - 12 + 2)
-                                    aaa = aaa + 10
+                                    g3.DrawString("2", fntt, Brushes.Black, bunsiX + itti + 4, yy - 12 + 2)
+                                    bunsiX = bunsiX + 10
                                 Else
                                     If mo.Substring(zz, 1) >= "a" And mo.Substring(zz, 1) <= "z" Then
-                                        g3.DrawString(mo.Substring(zz, 1), fntcc, Brushes.Black, aaa + itti, yy - 12 - 5 + 2)
+                                        g3.DrawString(mo.Substring(zz, 1), fntcc, Brushes.Black, bunsiX + itti, yy - 12 - 5 + 2)
                                     Else
-                                        g3.DrawString(mo.Substring(zz, 1), fnt, Brushes.Black, aaa + itti, yy - 12)
+                                        g3.DrawString(mo.Substring(zz, 1), fnt, Brushes.Black, bunsiX + itti, yy - 12)
                                     End If
-                                    aaa = aaa + 14
+                                    bunsiX = bunsiX + 14
                                 End If
-                                ' lt2 is overwritten at each + or - after the √. The overline
+                                ' bouOwari is overwritten at each + or - after the √. The overline
                                 ' therefore ends at the last sign, so in "√3+1" it covers only the
                                 ' 3.
-                                If lt = 6 Then
+                                If ruutoHaba = 6 Then
                                     If mo.Substring(zz, 1) = "+" Or mo.Substring(zz, 1) = "-" Then
-                                        lt2 = aaa + 5 - 14
+                                        bouOwari = bunsiX + 5 - 14
                                     End If
                                 End If
                             Next
-                            If lt = 6 Then
-                                If lt2 = 0 Then lt2 = aaa + 5
-                                g3.DrawLine(pen1b, mu0 + itti, yy - 11, lt2 + itti, yy - 11)
+                            If ruutoHaba = 6 Then
+                                If bouOwari = 0 Then bouOwari = bunsiX + 5
+                                g3.DrawLine(pen1b, bouHajime + itti, yy - 11, bouOwari + itti, yy - 11)
                             End If
 
                             For zz = 0 To wa.Length - 1
@@ -296,52 +296,52 @@ Partial Public Class Form31
                             nn = nn + wa.ToString.Length + 1
                         Else
                             itti = (mo.ToString.Length - wa.ToString.Length) * 7
-                            aaa = xx + sum + 5
+                            bunsiX = xx + sum + 5
 
-                            lt = 0 'wの計算
-                            mu0 = 0
-                            w2 = 0
+                            ruutoHaba = 0 'wの計算
+                            bouHajime = 0
+                            bunsiOwari = 0
                             w5 = 0
-                            lt2 = 0
+                            bouOwari = 0
 
                             For zz = 0 To mo.Length - 1
                                 If mo.Substring(zz, 1) = "√" Then
-                                    g3.DrawString("√", fnt, Brushes.Black, aaa, yy - 12)
-                                    mu0 = aaa + 15 + 5
-                                    aaa = aaa + 15 + 2
-                                    lt = 6
+                                    g3.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                    bouHajime = bunsiX + 15 + 5
+                                    bunsiX = bunsiX + 15 + 2
+                                    ruutoHaba = 6
                                     w5 = 2
                                 ElseIf mo.Substring(zz, 1) = "Æ" Then
-                                    g3.DrawString("+", fnt, Brushes.Black, aaa, yy - 14)
-                                    g3.DrawString("-", fnt, Brushes.Black, aaa, yy - 4)
-                                    aaa = aaa + 14
+                                    g3.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                                    g3.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                                    bunsiX = bunsiX + 14
                                 ElseIf mo.Substring(zz, 1) = "^" Then
-                                    g3.DrawString("2", fntt, Brushes.Black, aaa + 4, yy - 12)
-                                    aaa = aaa + 10
+                                    g3.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                                    bunsiX = bunsiX + 10
                                 Else
                                     If mo.Substring(zz, 1) >= "a" And mo.Substring(zz, 1) <= "z" Then
-                                        g3.DrawString(mo.Substring(zz, 1), fntcc, Brushes.Black, aaa, yy - 12 - 5 + 2)
+                                        g3.DrawString(mo.Substring(zz, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5 + 2)
                                     Else
-                                        g3.DrawString(mo.Substring(zz, 1), fnt, Brushes.Black, aaa, yy - 12)
+                                        g3.DrawString(mo.Substring(zz, 1), fnt, Brushes.Black, bunsiX, yy - 12)
                                     End If
-                                    aaa = aaa + 14
+                                    bunsiX = bunsiX + 14
                                 End If
-                                If lt = 6 Then
+                                If ruutoHaba = 6 Then
                                     If mo.Substring(zz, 1) = "+" Or mo.Substring(zz, 1) = "-" Then
-                                        lt2 = aaa + 5 - 14
+                                        bouOwari = bunsiX + 5 - 14
                                     End If
                                 End If
                             Next
 
                             ' The radical overline is drawn only when the numerator held a √. It
-                            ' stops at lt2 when a sign followed the root, or else at the
+                            ' stops at bouOwari when a sign followed the root, or else at the
                             ' numerator's end.
-                            If lt = 6 Then
-                                w2 = aaa + 5
-                                If w2 > lt2 And lt2 > 0 Then
-                                    g3.DrawLine(pen1b, mu0, yy - 11, lt2, yy - 11)
+                            If ruutoHaba = 6 Then
+                                bunsiOwari = bunsiX + 5
+                                If bunsiOwari > bouOwari And bouOwari > 0 Then
+                                    g3.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                                 Else
-                                    g3.DrawLine(pen1b, mu0, yy - 11, w2, yy - 11)
+                                    g3.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                                 End If
                             End If
                             '-----
@@ -369,9 +369,9 @@ Partial Public Class Form31
                                 End If
                             Next
                             sum1 = mo.ToString.Length * 14 + 5
-                            ' lt adds 6 px to the bar when the numerator has a root.
-                            g3.DrawLine(pen1b, xx + sum + 5, 25 + yy - 12, xx + sum + sum1 + 7 + lt, 25 + yy - 12)
-                            sum = sum + sum1 + 7 + 5 + lt - 5
+                            ' ruutoHaba adds 6 px to the bar when the numerator has a root.
+                            g3.DrawLine(pen1b, xx + sum + 5, 25 + yy - 12, xx + sum + sum1 + 7 + ruutoHaba, 25 + yy - 12)
+                            sum = sum + sum1 + 7 + 5 + ruutoHaba - 5
                             nn = nn + mo.ToString.Length + 1
                         End If
                     End If

@@ -16,10 +16,10 @@ Partial Public Class Form41
         Dim gb As Graphics = Graphics.FromImage(btm)
         Dim h As Integer, i As Integer, w As Integer, fw As Integer
         Dim s1 As String, s2 As String
-        Dim WW As Integer, cc As Integer, xk As Integer
-        Dim yc As Integer, ccc As Integer, www As Integer, imax As Integer
+        Dim WW As Integer, cc As Integer, bunsiX As Integer
+        Dim yc As Integer, ruutoHaba As Integer, www As Integer, imax As Integer
         Dim sk As String, hk As String
-        Dim pxx As Integer, pyy As Integer, pww As Integer, phh As Integer
+        Dim pxx As Integer, bouHajime As Integer, bouOwari As Integer, bunboZure As Integer
 
 
         w = 40
@@ -211,44 +211,44 @@ Partial Public Class Form41
 
                         '- 中の文字の印字 -
                         yc = (s2.ToString.Length - s1.ToString.Length) * 7
-                        xk = xx + WW + 5
-                        ccc = 0
-                        pww = 0
+                        bunsiX = xx + WW + 5
+                        ruutoHaba = 0
+                        bouOwari = 0
                         pxx = 0
-                        pyy = 0
-                        phh = 0
+                        bouHajime = 0
+                        bunboZure = 0
                         For www = 0 To s1.Length - 1
                             If s1.Substring(www, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, xk + yc, yy - 12)
-                                ' pyy is the x where the root overline starts, and ccc = 6 widens
-                                ' the bar when a root is present. phh shifts the denominator 2 px.
-                                pyy = xk + 15 + 5
-                                xk = xk + 15 + 2
-                                ccc = 6
-                                phh = 2
+                                g3.DrawString("√", fnt, Brushes.Black, bunsiX + yc, yy - 12)
+                                ' bouHajime is the x where the root overline starts, and ruutoHaba = 6 widens
+                                ' the bar when a root is present. bunboZure shifts the denominator 2 px.
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ruutoHaba = 6
+                                bunboZure = 2
                             ElseIf s1.Substring(www, 1) = "Æ" Then
-                                g3.DrawString("+", fnt, Brushes.Black, xk + yc, yy - 12 - 2)
-                                g3.DrawString("-", fnt, Brushes.Black, xk + yc, yy - 12 + 8)
-                                xk = xk + 14
+                                g3.DrawString("+", fnt, Brushes.Black, bunsiX + yc, yy - 12 - 2)
+                                g3.DrawString("-", fnt, Brushes.Black, bunsiX + yc, yy - 12 + 8)
+                                bunsiX = bunsiX + 14
                             ElseIf s1.Substring(www, 1) = "^" Then
-                                g3.DrawString("2", fntt, Brushes.Black, xk + yc + 4, yy - 12 + 2)
-                                xk = xk + 10
+                                g3.DrawString("2", fntt, Brushes.Black, bunsiX + yc + 4, yy - 12 + 2)
+                                bunsiX = bunsiX + 10
 
                             ElseIf s1.Substring(www, 1) >= "a" And s1.Substring(www, 1) <= "z" Then
-                                g3.DrawString(s1.Substring(www, 1), fntcc, Brushes.Black, xk + yc, yy - 12 - 5 + 2)
-                                xk = xk + 14
+                                g3.DrawString(s1.Substring(www, 1), fntcc, Brushes.Black, bunsiX + yc, yy - 12 - 5 + 2)
+                                bunsiX = bunsiX + 14
                             Else
-                                g3.DrawString(s1.Substring(www, 1), fnt, Brushes.Black, xk + yc, yy - 12)
-                                xk = xk + 14
+                                g3.DrawString(s1.Substring(www, 1), fnt, Brushes.Black, bunsiX + yc, yy - 12)
+                                bunsiX = bunsiX + 14
                             End If
-                            If ccc = 6 Then
+                            If ruutoHaba = 6 Then
                                 ' A "+" or "-" after the root ends the overline before that sign.
-                                If s1.Substring(www, 1) = "+" Or s1.Substring(www, 1) = "-" Then pww = xk + 5 - 14
+                                If s1.Substring(www, 1) = "+" Or s1.Substring(www, 1) = "-" Then bouOwari = bunsiX + 5 - 14
                             End If
                         Next
-                        If ccc = 6 Then
-                            If pww = 0 Then pww = xk + 5
-                            g3.DrawLine(pen1b, pyy + yc, yy - 11, pww + yc, yy - 11)
+                        If ruutoHaba = 6 Then
+                            If bouOwari = 0 Then bouOwari = bunsiX + 5
+                            g3.DrawLine(pen1b, bouHajime + yc, yy - 11, bouOwari + yc, yy - 11)
                         End If
                         '下書かれる文字を書く
                         For www = 0 To s2.Length - 1
@@ -287,71 +287,71 @@ Partial Public Class Form41
                     Else
                         '<分母のオフセットをする>
                         yc = (s1.ToString.Length - s2.ToString.Length) * 7
-                        xk = xx + WW + 5
-                        ccc = 0
-                        pww = 0
+                        bunsiX = xx + WW + 5
+                        ruutoHaba = 0
+                        bouOwari = 0
                         pxx = 0
-                        pyy = 0
-                        phh = 0
+                        bouHajime = 0
+                        bunboZure = 0
                         For www = 0 To s1.Length - 1
                             If s1.Substring(www, 1) = "√" Then
-                                g3.DrawString("√", fnt, Brushes.Black, xk, yy - 12)
-                                pyy = xk + 15 + 5
-                                xk = xk + 15 + 2
-                                ccc = 6
-                                phh = 2
+                                g3.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ruutoHaba = 6
+                                bunboZure = 2
                             ElseIf s1.Substring(www, 1) = "Æ" Then
-                                g3.DrawString("+", fnt, Brushes.Black, xk, yy - 12 - 2)
-                                g3.DrawString("-", fnt, Brushes.Black, xk, yy - 12 + 8)
-                                xk = xk + 14
+                                g3.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 12 - 2)
+                                g3.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 12 + 8)
+                                bunsiX = bunsiX + 14
                             ElseIf s1.Substring(www, 1) = "^" Then
-                                g3.DrawString("2", fntt, Brushes.Black, xk + 4, yy - 12)
-                                xk = xk + 10
+                                g3.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                                bunsiX = bunsiX + 10
 
                             ElseIf s1.Substring(www, 1) >= "a" And s1.Substring(www, 1) <= "z" Then
-                                g3.DrawString(s1.Substring(www, 1), fntcc, Brushes.Black, xk, yy - 12 - 5 + 2)
-                                xk = xk + 14
+                                g3.DrawString(s1.Substring(www, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5 + 2)
+                                bunsiX = bunsiX + 14
 
                             Else
-                                g3.DrawString(s1.Substring(www, 1), fnt, Brushes.Black, xk, yy - 12)
-                                xk = xk + 14
+                                g3.DrawString(s1.Substring(www, 1), fnt, Brushes.Black, bunsiX, yy - 12)
+                                bunsiX = bunsiX + 14
                             End If
-                            If ccc = 6 Then
-                                If s1.Substring(www, 1) = "+" Or s1.Substring(www, 1) = "-" Then pww = xk + 5 - 14
+                            If ruutoHaba = 6 Then
+                                If s1.Substring(www, 1) = "+" Or s1.Substring(www, 1) = "-" Then bouOwari = bunsiX + 5 - 14
                             End If
                         Next
-                        If ccc = 6 Then
-                            pxx = xk + 5
+                        If ruutoHaba = 6 Then
+                            pxx = bunsiX + 5
                             ' Uses the sign position only when it falls before the end of the
                             ' numerator.
-                            If pxx > pww And pww > 0 Then g3.DrawLine(pen1b, pyy, yy - 12 + 1, pww, yy - 12 + 1) Else g3.DrawLine(pen1b, pyy, yy - 12 + 1, pxx, yy - 12 + 1)
+                            If pxx > bouOwari And bouOwari > 0 Then g3.DrawLine(pen1b, bouHajime, yy - 12 + 1, bouOwari, yy - 12 + 1) Else g3.DrawLine(pen1b, bouHajime, yy - 12 + 1, pxx, yy - 12 + 1)
                         End If
                         '下に書かれる文字を書く
                         For www = 0 To s2.Length - 1
                             If s2.Substring(www, 1) >= "a" And s2.Substring(www, 1) <= "z" Then
-                                g3.DrawString(s2.Substring(www, 1), fntcc, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 12 - 5 + 2)
+                                g3.DrawString(s2.Substring(www, 1), fntcc, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 12 - 5 + 2)
                             ElseIf s2.Substring(www, 1) = "^" Then
-                                g3.DrawString("2", fntt, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 12 + 2)
+                                g3.DrawString("2", fntt, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 12 + 2)
                             ElseIf s2.Substring(www, 1) = "ß" Then
-                                g3.DrawString("√", fnt, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 8)
+                                g3.DrawString("√", fnt, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 8)
                                 waru = True
-                                g3.DrawLine(pen1b, xx + WW + 15 + yc + phh + 15 * (www + 1), 25 + yy - 9, xx + WW + 15 + yc + phh + 15 * (www + 1) + 10, 25 + yy - 9)
+                                g3.DrawLine(pen1b, xx + WW + 15 + yc + bunboZure + 15 * (www + 1), 25 + yy - 9, xx + WW + 15 + yc + bunboZure + 15 * (www + 1) + 10, 25 + yy - 9)
                             ElseIf s2.Substring(www, 1) = "á" Then
-                                g3.DrawString("√", fnt, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 8)
+                                g3.DrawString("√", fnt, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 8)
                                 waru = True
-                                g3.DrawLine(pen1b, xx + WW + 15 + yc + phh + 15 * (www + 1), 25 + yy - 9, xx + WW + 15 + yc + phh + 15 * (www + 1) + 25, 25 + yy - 9)
+                                g3.DrawLine(pen1b, xx + WW + 15 + yc + bunboZure + 15 * (www + 1), 25 + yy - 9, xx + WW + 15 + yc + bunboZure + 15 * (www + 1) + 25, 25 + yy - 9)
                             Else
                                 If waru = False Then
-                                    g3.DrawString(s2.Substring(www, 1), fnt, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 12)
+                                    g3.DrawString(s2.Substring(www, 1), fnt, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 12)
                                 Else
-                                    g3.DrawString(s2.Substring(www, 1), fnt, Brushes.Black, xx + WW + 5 + 0 + yc + phh + 15 * www, 23 + yy - 8)
+                                    g3.DrawString(s2.Substring(www, 1), fnt, Brushes.Black, xx + WW + 5 + 0 + yc + bunboZure + 15 * www, 23 + yy - 8)
                                 End If
                             End If
                         Next
                         '1段目の横線を書く
                         fw = s1.ToString.Length * 14 + 5
-                        g3.DrawLine(pen1b, xx + WW + 5, 25 + yy - 12, xx + WW + fw + 7 + ccc, 25 + yy - 12)
-                        WW = WW + fw + 7 + 5 + ccc - 5
+                        g3.DrawLine(pen1b, xx + WW + 5, 25 + yy - 12, xx + WW + fw + 7 + ruutoHaba, 25 + yy - 12)
+                        WW = WW + fw + 7 + 5 + ruutoHaba - 5
                         cc = cc + s1.ToString.Length + 1
                     End If
                 End If

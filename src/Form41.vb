@@ -45,8 +45,8 @@ Partial Public Class Form41
     Sub Gyou2(xx As Integer, yy As Integer, st As String, su As Integer)
 
         Dim s, t, u, v As String
-        Dim i, k, gosa, hasu1, hasu2, hasu3, hasu4, h As Integer
-        Dim ks, pp, gg, lll, lx, mi As Integer
+        Dim i, k, gosa, hasu1, hasu2, bunboZure, bunsiOwari, h As Integer
+        Dim ks, bouHajime, gg, bunsiX, ruutoHaba, bouOwari As Integer
         Dim fflag As Boolean = False
         Dim bmp As New Bitmap(50, 100)
         Dim g2 As Graphics = Graphics.FromImage(bmp)
@@ -255,44 +255,44 @@ Partial Public Class Form41
                     ' gives gosa = 7. The bar is 13 px per denominator character plus 18.
                     If s.ToString.Length < t.ToString.Length Then
                         gosa = (t.ToString.Length - s.ToString.Length) * 7
-                        lll = xx + hasu2 + 5
-                        lx = 0
-                        pp = 0
-                        mi = 0
-                        hasu3 = 0
-                        hasu4 = 0
+                        bunsiX = xx + hasu2 + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bouOwari = 0
+                        bunboZure = 0
+                        bunsiOwari = 0
                         tt = 0
                         For tt = 0 To s.Length - 1
                             If s.Substring(tt, 1) = "√" Then
-                                g.DrawString("√", fnt, Brushes.Black, lll + gosa, yy - 12)
-                                pp = lll + 15 + 5
-                                lll = lll + 15 + 2
-                                lx = 6
-                                hasu3 = 2
+                                g.DrawString("√", fnt, Brushes.Black, bunsiX + gosa, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ruutoHaba = 6
+                                bunboZure = 2
 
-                                xxx = lll
+                                xxx = bunsiX
                                 gg = s.Length - s.IndexOf("√")
 
                             ElseIf s.Substring(tt, 1) = "Æ" Then
-                                g.DrawString("+", fnt, Brushes.Black, lll + gosa, yy - 14)
-                                g.DrawString("-", fnt, Brushes.Black, lll + gosa, yy - 4)
-                                lll = lll + 14
+                                g.DrawString("+", fnt, Brushes.Black, bunsiX + gosa, yy - 14)
+                                g.DrawString("-", fnt, Brushes.Black, bunsiX + gosa, yy - 4)
+                                bunsiX = bunsiX + 14
                             ElseIf s.Substring(tt, 1) = "^" Then
-                                g.DrawString("2", fntt, Brushes.Black, lll + gosa + 4, yy - 12)
-                                lll = lll + 10
+                                g.DrawString("2", fntt, Brushes.Black, bunsiX + gosa + 4, yy - 12)
+                                bunsiX = bunsiX + 10
                             Else
                                 If s.Substring(tt, 1) >= "a" And s.Substring(tt, 1) <= "z" Then
-                                    g.DrawString(s.Substring(tt, 1), fntcc, Brushes.Black, lll + gosa, yy - 12 - 5 + 2)
+                                    g.DrawString(s.Substring(tt, 1), fntcc, Brushes.Black, bunsiX + gosa, yy - 12 - 5 + 2)
                                 Else
-                                    g.DrawString(s.Substring(tt, 1), fnt, Brushes.Black, lll + gosa, yy - 12)
+                                    g.DrawString(s.Substring(tt, 1), fnt, Brushes.Black, bunsiX + gosa, yy - 12)
                                 End If
-                                lll = lll + 14
+                                bunsiX = bunsiX + 14
                             End If
-                            If lx = 6 Then
+                            If ruutoHaba = 6 Then
                                 If s.Substring(tt, 1) = "+" Or s.Substring(tt, 1) = "-" Then
-                                    ' mi marks 5 px past the start of a "+" or "-" after a
+                                    ' bouOwari marks 5 px past the start of a "+" or "-" after a
                                     ' root. The last such sign wins.
-                                    mi = lll + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
 
@@ -338,42 +338,42 @@ Partial Public Class Form41
 
                     Else
                         ' With the longer numerator, gosa shifts the denominator instead.
-                        ' hasu3 adds 2 px more when the numerator holds a root.
+                        ' bunboZure adds 2 px more when the numerator holds a root.
                         gosa = (s.ToString.Length - t.ToString.Length) * 7
-                        lll = xx + hasu2 + 5
-                        lx = 0
-                        pp = 0
-                        mi = 0
-                        hasu3 = 0
-                        hasu4 = 0
+                        bunsiX = xx + hasu2 + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bouOwari = 0
+                        bunboZure = 0
+                        bunsiOwari = 0
                         tt = 0
                         For tt = 0 To s.Length - 1
                             If s.Substring(tt, 1) = "√" Then
-                                g.DrawString("√", fnt, Brushes.Black, lll, yy - 12)
-                                pp = lll + 15 + 5
-                                lll = lll + 15 + 2
-                                lx = 6
-                                hasu3 = 2
+                                g.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
+                                ruutoHaba = 6
+                                bunboZure = 2
 
                             ElseIf s.Substring(tt, 1) = "Æ" Then
-                                g.DrawString("+", fnt, Brushes.Black, lll, yy - 14)
-                                g.DrawString("-", fnt, Brushes.Black, lll, yy - 4)
-                                lll = lll + 14
+                                g.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                                g.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                                bunsiX = bunsiX + 14
                             ElseIf s.Substring(tt, 1) = "^" Then
-                                g.DrawString("2", fntt, Brushes.Black, lll + 4, yy - 12)
-                                lll = lll + 10
+                                g.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                                bunsiX = bunsiX + 10
                             Else
 
                                 If s.Substring(tt, 1) >= "a" And s.Substring(tt, 1) <= "z" Then
-                                    g.DrawString(s.Substring(tt, 1), fntcc, Brushes.Black, lll, yy - 12 - 5)
+                                    g.DrawString(s.Substring(tt, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5)
                                 Else
-                                    g.DrawString(s.Substring(tt, 1), fnt, Brushes.Black, lll, yy - 12)
+                                    g.DrawString(s.Substring(tt, 1), fnt, Brushes.Black, bunsiX, yy - 12)
                                 End If
-                                lll = lll + 14
+                                bunsiX = bunsiX + 14
                             End If
-                            If lx = 6 Then
+                            If ruutoHaba = 6 Then
                                 If s.Substring(tt, 1) = "+" Or s.Substring(tt, 1) = "-" Then
-                                    mi = lll + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
 
@@ -381,39 +381,39 @@ Partial Public Class Form41
                         ' The root's overline ends at that sign when one follows the root, so
                         ' a trailing "+ …" stays outside the radical. Otherwise it runs 5 px
                         ' past the numerator.
-                        If lx = 6 Then
-                            hasu4 = lll + 5
-                            If hasu4 > mi And mi > 0 Then
-                                g.DrawLine(pen1b, pp, yy - 11, mi, yy - 11)
+                        If ruutoHaba = 6 Then
+                            bunsiOwari = bunsiX + 5
+                            If bunsiOwari > bouOwari And bouOwari > 0 Then
+                                g.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                             Else
-                                g.DrawLine(pen1b, pp, yy - 11, hasu4, yy - 11)
+                                g.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                             End If
                         End If
                         For tt = 0 To t.Length - 1
                             If t.Substring(tt, 1) >= "a" And t.Substring(tt, 1) <= "z" Then
-                                g.DrawString(t.Substring(tt, 1), fntcc, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 12 - 5 + 2)
+                                g.DrawString(t.Substring(tt, 1), fntcc, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 12 - 5 + 2)
                             ElseIf t.Substring(tt, 1) = "^" Then
-                                g.DrawString("2", fntt, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 12 + 2)
+                                g.DrawString("2", fntt, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 12 + 2)
                             ElseIf t.Substring(tt, 1) = "ß" Then
-                                g.DrawString("√", fnt, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 8)
                                 fflag = True
-                                g.DrawLine(pen1b, xx + hasu2 + 15 + gosa + hasu3 + 15 * (tt + 1), 25 + yy - 9, xx + hasu2 + 15 + gosa + hasu3 + 15 * (tt + 1) + 10, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + hasu2 + 15 + gosa + bunboZure + 15 * (tt + 1), 25 + yy - 9, xx + hasu2 + 15 + gosa + bunboZure + 15 * (tt + 1) + 10, 25 + yy - 9)
                             ElseIf t.Substring(tt, 1) = "á" Then
-                                g.DrawString("√", fnt, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 8)
                                 fflag = True
-                                g.DrawLine(pen1b, xx + hasu2 + 15 + gosa + hasu3 + 15 * (tt + 1), 25 + yy - 9, xx + hasu2 + 15 + gosa + hasu3 + 15 * (tt + 1) + 25, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + hasu2 + 15 + gosa + bunboZure + 15 * (tt + 1), 25 + yy - 9, xx + hasu2 + 15 + gosa + bunboZure + 15 * (tt + 1) + 25, 25 + yy - 9)
                             Else
                                 If fflag = False Then
-                                    g.DrawString(t.Substring(tt, 1), fnt, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 12)
+                                    g.DrawString(t.Substring(tt, 1), fnt, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 12)
                                 Else
-                                    g.DrawString(t.Substring(tt, 1), fnt, Brushes.Black, xx + hasu2 + 5 + gosa + hasu3 + 15 * tt, 23 + yy - 8)
+                                    g.DrawString(t.Substring(tt, 1), fnt, Brushes.Black, xx + hasu2 + 5 + gosa + bunboZure + 15 * tt, 23 + yy - 8)
                                 End If
                             End If
                         Next
                         h = s.ToString.Length * 14 + 5
-                        ' lx widens the bar by 6 px when the numerator contains a root.
-                        g.DrawLine(pen1b, xx + hasu2 + 5, 25 + yy - 12, xx + hasu2 + h + 7 + lx, 25 + yy - 12)
-                        hasu2 = hasu2 + h + 7 + 5 + lx - 5
+                        ' ruutoHaba widens the bar by 6 px when the numerator contains a root.
+                        g.DrawLine(pen1b, xx + hasu2 + 5, 25 + yy - 12, xx + hasu2 + h + 7 + ruutoHaba, 25 + yy - 12)
+                        hasu2 = hasu2 + h + 7 + 5 + ruutoHaba - 5
                         ks = ks + s.ToString.Length + 1
                     End If
                 End If

@@ -191,7 +191,7 @@ Partial Public Class Form51
                 mozi2 = Microsoft.VisualBasic.Left(st, ddd)
                 st = st.Remove(0, ddd) + "                                    　 "
 
-                Dim haba As Integer
+                Dim bunsiX As Integer
                 aa = aa + 2
                 ' A numerator of "0" draws only 0. A denominator of "1" draws the numerator alone,
                 ' with no bar.
@@ -208,42 +208,42 @@ Partial Public Class Form51
                     ' character per extra character. For example, a 1-character numerator over a
                     ' 3-character denominator gives sp = 14.
                     sp = (mozi2.ToString.Length - mozi1.ToString.Length) * 7
-                    haba = xx + aa + 5
-                    Dim test As Integer = 0
-                    Dim yy2 As Integer = 0
-                    Dim nnn2 As Integer = 0
-                    Dim test2 As Integer = 0
-                    Dim test3 As Integer = 0
+                    bunsiX = xx + aa + 5
+                    Dim ruutoHaba As Integer = 0
+                    Dim bouHajime As Integer = 0
+                    Dim bunsiOwari As Integer = 0
+                    Dim bunboZure As Integer = 0
+                    Dim bouOwari As Integer = 0
                     For j = 0 To mozi1.Length - 1
                         If mozi1.Substring(j, 1) = "√" Then
-                            g3.DrawString("√", fnt, Brushes.Black, haba + sp, yy - 12)
-                            yy2 = haba + 15 + 5
-                            haba = haba + 15 + 2
-                            test = 6
-                            test2 = 2
+                            g3.DrawString("√", fnt, Brushes.Black, bunsiX + sp, yy - 12)
+                            bouHajime = bunsiX + 15 + 5
+                            bunsiX = bunsiX + 15 + 2
+                            ruutoHaba = 6
+                            bunboZure = 2
                         ElseIf mozi1.Substring(j, 1) = "Æ" Then
-                            g3.DrawString("+", fnt, Brushes.Black, haba + sp, yy - 12 - 2)
-                            g3.DrawString("-", fnt, Brushes.Black, haba + sp, yy - 4)
-                            haba = haba + 14
+                            g3.DrawString("+", fnt, Brushes.Black, bunsiX + sp, yy - 12 - 2)
+                            g3.DrawString("-", fnt, Brushes.Black, bunsiX + sp, yy - 4)
+                            bunsiX = bunsiX + 14
                         ElseIf mozi1.Substring(j, 1) = "^" Then
-                            g3.DrawString("2", fntt, Brushes.Black, haba + sp + 4, yy - 12 + 2)
-                            haba = haba + 10
+                            g3.DrawString("2", fntt, Brushes.Black, bunsiX + sp + 4, yy - 12 + 2)
+                            bunsiX = bunsiX + 10
                         ElseIf mozi1.Substring(j, 1) >= "a" And mozi1.Substring(j, 1) <= "z" Then
-                            g3.DrawString(mozi1.Substring(j, 1), fntcc, Brushes.Black, haba + sp, yy - 12 - 5 + 2)
-                            haba = haba + 14
+                            g3.DrawString(mozi1.Substring(j, 1), fntcc, Brushes.Black, bunsiX + sp, yy - 12 - 5 + 2)
+                            bunsiX = bunsiX + 14
                         Else
-                            g3.DrawString(mozi1.Substring(j, 1), fnt, Brushes.Black, haba + sp, yy - 12)
-                            haba = haba + 14
+                            g3.DrawString(mozi1.Substring(j, 1), fnt, Brushes.Black, bunsiX + sp, yy - 12)
+                            bunsiX = bunsiX + 14
                         End If
-                        If test = 6 Then
+                        If ruutoHaba = 6 Then
                             If mozi1.Substring(j, 1) = "+" Or mozi1.Substring(j, 1) = "-" Then
-                                test3 = haba + 5 - 14
+                                bouOwari = bunsiX + 5 - 14
                             End If
                         End If
                     Next
-                    If test = 6 Then
-                        If test3 = 0 Then test3 = haba + 5
-                        g3.DrawLine(pen1b, yy2 + sp, yy - 11, test3 + sp, yy - 11)
+                    If ruutoHaba = 6 Then
+                        If bouOwari = 0 Then bouOwari = bunsiX + 5
+                        g3.DrawLine(pen1b, bouHajime + sp, yy - 11, bouOwari + sp, yy - 11)
                     End If
 
                     For j = 0 To mozi2.Length - 1
@@ -280,73 +280,73 @@ Partial Public Class Form51
 
                 Else
                     sp = (mozi1.ToString.Length - mozi2.ToString.Length) * 7
-                    haba = xx + aa + 5
-                    Dim test As Integer = 0
-                    Dim yy2 As Integer = 0
-                    Dim nnn2 As Integer = 0
-                    Dim test2 As Integer = 0
-                    Dim test3 As Integer = 0
+                    bunsiX = xx + aa + 5
+                    Dim ruutoHaba As Integer = 0
+                    Dim bouHajime As Integer = 0
+                    Dim bunsiOwari As Integer = 0
+                    Dim bunboZure As Integer = 0
+                    Dim bouOwari As Integer = 0
                     For j = 0 To mozi1.Length - 1
-                        ' After a root sign, yy2 is where its overline starts. test widens the bar
-                        ' and the advance by 6, and test2 moves the denominator 2 px right.
+                        ' After a root sign, bouHajime is where its overline starts. ruutoHaba widens the bar
+                        ' and the advance by 6, and bunboZure moves the denominator 2 px right.
                         If mozi1.Substring(j, 1) = "√" Then
-                            g3.DrawString("√", fnt, Brushes.Black, haba, yy - 12)
-                            yy2 = haba + 15 + 5
-                            haba = haba + 15 + 2
-                            test = 6
-                            test2 = 2
+                            g3.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                            bouHajime = bunsiX + 15 + 5
+                            bunsiX = bunsiX + 15 + 2
+                            ruutoHaba = 6
+                            bunboZure = 2
                         ElseIf mozi1.Substring(j, 1) = "Æ" Then
-                            g3.DrawString("+", fnt, Brushes.Black, haba, yy - 14)
-                            g3.DrawString("-", fnt, Brushes.Black, haba, yy - 4)
-                            haba = haba + 14
+                            g3.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                            g3.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                            bunsiX = bunsiX + 14
                         ElseIf mozi1.Substring(j, 1) = "^" Then
-                            g3.DrawString("2", fntt, Brushes.Black, haba + 4, yy - 12)
-                            haba = haba + 10
+                            g3.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
+                            bunsiX = bunsiX + 10
                         ElseIf mozi1.Substring(j, 1) >= "a" And mozi1.Substring(j, 1) <= "z" Then
-                            g3.DrawString(mozi1.Substring(j, 1), fntcc, Brushes.Black, haba, yy - 12 - 5 + 2)
-                            haba = haba + 14
+                            g3.DrawString(mozi1.Substring(j, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5 + 2)
+                            bunsiX = bunsiX + 14
                         Else
-                            g3.DrawString(mozi1.Substring(j, 1), fnt, Brushes.Black, haba, yy - 12)
-                            haba = haba + 14
+                            g3.DrawString(mozi1.Substring(j, 1), fnt, Brushes.Black, bunsiX, yy - 12)
+                            bunsiX = bunsiX + 14
                         End If
-                        If test = 6 Then
+                        If ruutoHaba = 6 Then
                             If mozi1.Substring(j, 1) = "+" Or mozi1.Substring(j, 1) = "-" Then
-                                ' test3 ends the overline just before the last + or - that follows
+                                ' bouOwari ends the overline just before the last + or - that follows
                                 ' the root, so only the term under the root is covered.
-                                test3 = haba + 5 - 14
+                                bouOwari = bunsiX + 5 - 14
                             End If
                         End If
                     Next
 
-                    If test = 6 Then
-                        nnn2 = haba + 5
-                        ' When no + or - followed the root, test3 is still 0 and the overline runs
+                    If ruutoHaba = 6 Then
+                        bunsiOwari = bunsiX + 5
+                        ' When no + or - followed the root, bouOwari is still 0 and the overline runs
                         ' to the end of the numerator.
-                        If nnn2 > test3 And test3 > 0 Then
-                            g3.DrawLine(pen1b, yy2, yy - 11, test3, yy - 11)
+                        If bunsiOwari > bouOwari And bouOwari > 0 Then
+                            g3.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                         Else
-                            g3.DrawLine(pen1b, yy2, yy - 11, nnn2, yy - 11)
+                            g3.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                         End If
                     End If
 
                     For j = 0 To mozi2.Length - 1
                         If mozi2.Substring(j, 1) >= "a" And mozi2.Substring(j, 1) <= "z" Then
-                            g3.DrawString(mozi2.Substring(j, 1), fntcc, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 12 - 5 + 2)
+                            g3.DrawString(mozi2.Substring(j, 1), fntcc, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 12 - 5 + 2)
                         ElseIf mozi2.Substring(j, 1) = "^" Then
-                            g3.DrawString("2", fntt, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 12 + 2)
+                            g3.DrawString("2", fntt, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 12 + 2)
                         ElseIf mozi2.Substring(j, 1) = "ß" Then
-                            g3.DrawString("√", fnt, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 8)
+                            g3.DrawString("√", fnt, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 8)
                             f5 = True
-                            g3.DrawLine(pen1b, xx + aa + 15 + sp + test2 + 15 * (j + 1), 25 + yy - 9, xx + aa + 15 + sp + test2 + 15 * (j + 1) + 10, 25 + yy - 9)
+                            g3.DrawLine(pen1b, xx + aa + 15 + sp + bunboZure + 15 * (j + 1), 25 + yy - 9, xx + aa + 15 + sp + bunboZure + 15 * (j + 1) + 10, 25 + yy - 9)
                         ElseIf mozi2.Substring(j, 1) = "á" Then
-                            g3.DrawString("√", fnt, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 8)
+                            g3.DrawString("√", fnt, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 8)
                             f5 = True
-                            g3.DrawLine(pen1b, xx + aa + 15 + sp + test2 + 15 * (j + 1), 25 + yy - 9, xx + aa + 15 + sp + test2 + 15 * (j + 1) + 25, 25 + yy - 9)
+                            g3.DrawLine(pen1b, xx + aa + 15 + sp + bunboZure + 15 * (j + 1), 25 + yy - 9, xx + aa + 15 + sp + bunboZure + 15 * (j + 1) + 25, 25 + yy - 9)
                         Else
                             If Not (f5) Then
-                                g3.DrawString(mozi2.Substring(j, 1), fnt, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 12)
+                                g3.DrawString(mozi2.Substring(j, 1), fnt, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 12)
                             Else
-                                g3.DrawString(mozi2.Substring(j, 1), fnt, Brushes.Black, xx + aa + 5 + sp + test2 + 15 * j, 23 + yy - 8)
+                                g3.DrawString(mozi2.Substring(j, 1), fnt, Brushes.Black, xx + aa + 5 + sp + bunboZure + 15 * j, 23 + yy - 8)
                             End If
                         End If
                     Next j
@@ -354,8 +354,8 @@ Partial Public Class Form51
                     ' Here the bar length follows the numerator at 14 px per character, and a
                     ' fraction counts one unit more than its longer part.
                     bb = mozi1.ToString.Length * 14 + 5
-                    g3.DrawLine(pen1b, xx + aa + 5, 25 + yy - 12, xx + aa + bb + 7 + test, 25 + yy - 12)
-                    aa = aa + bb + 7 + 5 + test - 5
+                    g3.DrawLine(pen1b, xx + aa + 5, 25 + yy - 12, xx + aa + bb + 7 + ruutoHaba, 25 + yy - 12)
+                    aa = aa + bb + 7 + 5 + ruutoHaba - 5
                     lenge = lenge + mozi1.ToString.Length + 1
                 End If
 

@@ -103,7 +103,7 @@ Partial Public Class Form51
         Dim h As Integer
         Dim i As Integer
         Dim j As Integer, l As Integer
-        Dim m As Integer, n As Integer, o As Integer, p As Integer, q As Integer, r As Integer
+        Dim bunsiX As Integer, ruutoHaba As Integer, bouHajime As Integer, bouOwari As Integer, bunsiOwari As Integer, bunboZure As Integer
         Dim x As Integer, y As Integer
         f = 40
         ' yy moves 12 px down, so fraction numerators drawn at yy - 12 sit at the caller's y and
@@ -320,42 +320,42 @@ Partial Public Class Form51
                         ' Centres the shorter part at about 7 px per character of length
                         ' difference, half a 14 px character. Numerator "3" over "12" gives k = 7.
                         k = (t.ToString.Length - s.ToString.Length) * 7
-                        m = xx + sp + 5
-                        n = 0
-                        o = 0
-                        r = 0
-                        q = 0
-                        p = 0
+                        bunsiX = xx + sp + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bunboZure = 0
+                        bunsiOwari = 0
+                        bouOwari = 0
                         For j = 0 To s.Length - 1
                             If CStr(s.Substring(j, 1)) = "√" Then
-                                g.DrawString("√", fnt, Brushes.Black, m + k, yy - 12)
-                                o = m + 15 + 5
-                                m = m + 15 + 2
+                                g.DrawString("√", fnt, Brushes.Black, bunsiX + k, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
 
-                                n = 6
-                                r = 2
-                                x = m
+                                ruutoHaba = 6
+                                bunboZure = 2
+                                x = bunsiX
                                 y = s.Length - s.IndexOf("√")
                             ElseIf CStr(s.Substring(j, 1)) = "Æ" Then
-                                g.DrawString("+", fnt, Brushes.Black, m + k, yy - 14)
-                                g.DrawString("-", fnt, Brushes.Black, m + k, yy - 4)
-                                m = m + 14
+                                g.DrawString("+", fnt, Brushes.Black, bunsiX + k, yy - 14)
+                                g.DrawString("-", fnt, Brushes.Black, bunsiX + k, yy - 4)
+                                bunsiX = bunsiX + 14
                             ElseIf CStr(s.Substring(j, 1)) = "^" Then
 
-                                g.DrawString("2", fntt, Brushes.Black, m + k + 4, yy - 12)
+                                g.DrawString("2", fntt, Brushes.Black, bunsiX + k + 4, yy - 12)
 
-                                m = m + 10
+                                bunsiX = bunsiX + 10
                             ElseIf CStr(s.Substring(j, 1)) >= "a" And s.Substring(j, 1).ToString <= "z" Then
-                                g.DrawString(s.Substring(j, 1), fntcc, Brushes.Black, m + k, yy - 12 - 5 + 2)
-                                m = m + 14
+                                g.DrawString(s.Substring(j, 1), fntcc, Brushes.Black, bunsiX + k, yy - 12 - 5 + 2)
+                                bunsiX = bunsiX + 14
                             Else
-                                g.DrawString(s.Substring(j, 1), fnt, Brushes.Black, m + k, yy - 12)
-                                m = m + 14
+                                g.DrawString(s.Substring(j, 1), fnt, Brushes.Black, bunsiX + k, yy - 12)
+                                bunsiX = bunsiX + 14
                             End If
-                            ' p records where a "+" or "-" following a √ starts, plus 5 px.
-                            If n = 6 Then
+                            ' bouOwari records where a "+" or "-" following a √ starts, plus 5 px.
+                            If ruutoHaba = 6 Then
                                 If s.Substring(j, 1) = "+" Or s.Substring(j, 1) = "-" Then
-                                    p = m + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
                         Next
@@ -393,90 +393,90 @@ Partial Public Class Form51
                         su2 += t.ToString.Length + 1
                     Else
                         k = (s.ToString.Length - t.ToString.Length) * 7
-                        m = xx + sp + 5
-                        n = 0
-                        o = 0
-                        r = 0
-                        q = 0
-                        p = 0
+                        bunsiX = xx + sp + 5
+                        ruutoHaba = 0
+                        bouHajime = 0
+                        bunboZure = 0
+                        bunsiOwari = 0
+                        bouOwari = 0
                         For j = 0 To s.Length - 1
                             If CStr(s.Substring(j, 1)) = "√" Then
-                                g.DrawString("√", fnt, Brushes.Black, m, yy - 12)
-                                o = m + 15 + 5
-                                m = m + 15 + 2
+                                g.DrawString("√", fnt, Brushes.Black, bunsiX, yy - 12)
+                                bouHajime = bunsiX + 15 + 5
+                                bunsiX = bunsiX + 15 + 2
 
-                                n = 6
-                                r = 2
+                                ruutoHaba = 6
+                                bunboZure = 2
                             ElseIf CStr(s.Substring(j, 1)) = "Æ" Then
-                                g.DrawString("+", fnt, Brushes.Black, m, yy - 14)
-                                g.DrawString("-", fnt, Brushes.Black, m, yy - 4)
-                                m = m + 14
+                                g.DrawString("+", fnt, Brushes.Black, bunsiX, yy - 14)
+                                g.DrawString("-", fnt, Brushes.Black, bunsiX, yy - 4)
+                                bunsiX = bunsiX + 14
 
                             ElseIf CStr(s.Substring(j, 1)) = "^" Then
 
-                                g.DrawString("2", fntt, Brushes.Black, m + 4, yy - 12)
+                                g.DrawString("2", fntt, Brushes.Black, bunsiX + 4, yy - 12)
 
-                                m = m + 10
+                                bunsiX = bunsiX + 10
 
                             ElseIf CStr(s.Substring(j, 1)) >= "a" And s.Substring(j, 1).ToString <= "z" Then
-                                g.DrawString(s.Substring(j, 1), fntcc, Brushes.Black, m, yy - 12 - 5)
-                                m = m + 14
+                                g.DrawString(s.Substring(j, 1), fntcc, Brushes.Black, bunsiX, yy - 12 - 5)
+                                bunsiX = bunsiX + 14
 
 
                             Else
-                                g.DrawString(s.Substring(j, 1), fnt, Brushes.Black, m, yy - 12)
-                                m = m + 14
+                                g.DrawString(s.Substring(j, 1), fnt, Brushes.Black, bunsiX, yy - 12)
+                                bunsiX = bunsiX + 14
 
 
                             End If
-                            If n = 6 Then
+                            If ruutoHaba = 6 Then
                                 If s.Substring(j, 1) = "+" Or s.Substring(j, 1) = "-" Then
-                                    p = m + 5 - 14
+                                    bouOwari = bunsiX + 5 - 14
                                 End If
                             End If
                         Next
-                        ' The root overline starts after the √ at o. It stops at the last "+" or
-                        ' "-" seen after the √ (p), or at the numerator's end (q) when there was
+                        ' The root overline starts after the √ at bouHajime. It stops at the last "+" or
+                        ' "-" seen after the √ (bouOwari), or at the numerator's end (bunsiOwari) when there was
                         ' none.
-                        If n = 6 Then
-                            q = m + 5
-                            If q > p And p > 0 Then
-                                g.DrawLine(pen1b, o, yy - 11, p, yy - 11)
+                        If ruutoHaba = 6 Then
+                            bunsiOwari = bunsiX + 5
+                            If bunsiOwari > bouOwari And bouOwari > 0 Then
+                                g.DrawLine(pen1b, bouHajime, yy - 11, bouOwari, yy - 11)
                             Else
-                                g.DrawLine(pen1b, o, yy - 11, q, yy - 11)
+                                g.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                             End If
                         End If
                         For j = 0 To t.Length - 1
                             If CStr(t.Substring(j, 1)) >= "a" And t.Substring(j, 1).ToString <= "z" Then
-                                ' r adds 2 px when the numerator holds a root, matching the 2 px
+                                ' bunboZure adds 2 px when the numerator holds a root, matching the 2 px
                                 ' the √ takes beyond 15.
-                                g.DrawString(t.Substring(j, 1), fntcc, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 12 - 5 + 2)
+                                g.DrawString(t.Substring(j, 1), fntcc, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 12 - 5 + 2)
 
                             ElseIf CStr(t.Substring(j, 1)) = "^" Then
-                                g.DrawString("2", fntt, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 12 + 2)
+                                g.DrawString("2", fntt, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 12 + 2)
 
                             ElseIf CStr(t.Substring(j, 1)) = "ß" Then
-                                g.DrawString("√", fnt, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 8)
                                 fG = True
-                                g.DrawLine(pen1b, xx + sp + 15 + k + r + 15 * (j + 1), 25 + yy - 9, xx + sp + 15 + k + r + 15 * (j + 1) + 10, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + sp + 15 + k + bunboZure + 15 * (j + 1), 25 + yy - 9, xx + sp + 15 + k + bunboZure + 15 * (j + 1) + 10, 25 + yy - 9)
                             ElseIf CStr(t.Substring(j, 1)) = "á" Then
-                                g.DrawString("√", fnt, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 8)
+                                g.DrawString("√", fnt, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 8)
                                 fG = True
-                                g.DrawLine(pen1b, xx + sp + 15 + k + r + 15 * (j + 1), 25 + yy - 9, xx + sp + 15 + k + r + 15 * (j + 1) + 25, 25 + yy - 9)
+                                g.DrawLine(pen1b, xx + sp + 15 + k + bunboZure + 15 * (j + 1), 25 + yy - 9, xx + sp + 15 + k + bunboZure + 15 * (j + 1) + 25, 25 + yy - 9)
                             Else
                                 If fG = False Then
-                                    g.DrawString(t.Substring(j, 1), fnt, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 12)
+                                    g.DrawString(t.Substring(j, 1), fnt, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 12)
                                 ElseIf fG = True Then
-                                    g.DrawString(t.Substring(j, 1), fnt, Brushes.Black, xx + sp + 5 + k + r + 15 * j, 23 + yy - 8)
+                                    g.DrawString(t.Substring(j, 1), fnt, Brushes.Black, xx + sp + 5 + k + bunboZure + 15 * j, 23 + yy - 8)
 
                                 End If
                             End If
                         Next
                         ' With s = "12" and no root, l = 33, the bar ends at sp + 40, and sp
-                        ' advances 40. A root (n = 6) lengthens both by 6.
+                        ' advances 40. A root (ruutoHaba = 6) lengthens both by 6.
                         l = s.ToString.Length * 14 + 5
-                        g.DrawLine(pen1b, xx + sp + 5, 25 + yy - 12, xx + sp + l + 7 + n, 25 + yy - 12)
-                        sp = sp + l + 7 + 5 + n - 5
+                        g.DrawLine(pen1b, xx + sp + 5, 25 + yy - 12, xx + sp + l + 7 + ruutoHaba, 25 + yy - 12)
+                        sp = sp + l + 7 + 5 + ruutoHaba - 5
                         su2 += s.ToString.Length + 1
                     End If
                 End If
