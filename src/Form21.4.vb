@@ -433,40 +433,40 @@ Partial Public Class Form21
         Dim fnt2 As New Font("ＭＳ Ｐゴシック", 18)
         Dim fnt As New Font("times New Roman", 24, FontStyle.Italic)
 
-        Dim atan1, atan2, kyori, shitenddy, p1, p2, vect As Single
+        Dim houkou1, houkou2, kyori, shitenddy, kaishi, shuuryou, kakudo As Single
         Dim sx, sy, ax, ay, c2 As Integer
         Dim tbai, bai As Integer
         tbai = 1
-        p1 = 0
-        p2 = 0
-        vect = 0
+        kaishi = 0
+        shuuryou = 0
+        kakudo = 0
         bai = 40
         ' Screen y points down, so these angles grow clockwise, the same way DrawArc measures its
         ' start and sweep. Both are then moved into the range 0 to 360.
-        atan1 = Math.Atan2(y1 - y2, x1 - x2) * 180 / Math.PI
-        atan2 = Math.Atan2(y3 - y2, x3 - x2) * 180 / Math.PI
-        If atan1 < 0 Then
-            atan1 = 360 + atan1
+        houkou1 = Math.Atan2(y1 - y2, x1 - x2) * 180 / Math.PI
+        houkou2 = Math.Atan2(y3 - y2, x3 - x2) * 180 / Math.PI
+        If houkou1 < 0 Then
+            houkou1 = 360 + houkou1
         End If
-        If atan2 < 0 Then
-            atan2 = 360 + atan2
+        If houkou2 < 0 Then
+            houkou2 = 360 + houkou2
         End If
-        If atan2 > atan1 Then
-            vect = atan2 - atan1
-            p1 = atan1
-            p2 = atan2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         Else
-            vect = atan1 - atan2
-            p1 = atan2
-            p2 = atan1
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         End If
         ' Keeps the sweep under 180 so the arc marks the inner angle. Example: directions 350 and
-        ' 10 give vect 340, which becomes 20 with p1 = -10, so the arc runs from -10 through 0 to
+        ' 10 give kakudo 340, which becomes 20 with kaishi = -10, so the arc runs from -10 through 0 to
         ' 10.
-        If vect > 180 Then
-            vect = 360 - vect
-            p1 = p2 - 360
-            p2 = p1
+        If kakudo > 180 Then
+            kakudo = 360 - kakudo
+            kaishi = shuuryou - 360
+            shuuryou = kaishi
         End If
         ' With kei False nothing is drawn, and the call only measures the angle.
         If kei = True Then
@@ -476,56 +476,56 @@ Partial Public Class Form21
                     ' Arc radius depends on angle size: 30 or less gives 40 * 4 / 3 = 53 after
                     ' Integer rounding, 30 to 50 gives 35, and 50 and over gives 24. Select Case
                     ' takes the first match, so exactly 30 uses 53 and exactly 50 uses 35.
-                    Select Case Math.Abs(vect)
+                    Select Case Math.Abs(kakudo)
                         Case <= 30
                             bai = bai * 4 / 3
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case 30 To 50
                             bai = bai - 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case >= 50
                             bai = bai * 3 / 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                     End Select
                 Case 1 '大きさを記述（文字列を90のときは斜辺とする）
-                    st = Math.Round(Math.Abs(vect)).ToString 'Math　Math.Abs(int)の整数を表示するとき
+                    st = Math.Round(Math.Abs(kakudo)).ToString 'Math　Math.Abs(int)の整数を表示するとき
                     Dim c0, bx, by, ex, ey As Integer
                     ' The rounded text "90" selects the square corner mark. 1.42 is close to the
                     ' square root of 2, so with bai = 20 the corner lies about 28 pixels out along
-                    ' p1 + 45, and the two strokes close a 20-pixel square.
+                    ' kaishi + 45, and the two strokes close a 20-pixel square.
                     If st = "90" Then
                         bai = bai / 2
-                        ax = x2 + bai * Math.Cos(p1 / 180 * Math.PI)
-                        ay = y2 + bai * Math.Sin(p1 / 180 * Math.PI)
-                        bx = x2 + bai * 1.42 * Math.Cos((p1 + 45) / 180 * Math.PI)
-                        by = y2 + bai * 1.42 * Math.Sin((p1 + 45) / 180 * Math.PI)
-                        ex = x2 + bai * Math.Cos((p1 + vect) / 180 * Math.PI)
-                        ey = y2 + bai * Math.Sin((p1 + vect) / 180 * Math.PI)
+                        ax = x2 + bai * Math.Cos(kaishi / 180 * Math.PI)
+                        ay = y2 + bai * Math.Sin(kaishi / 180 * Math.PI)
+                        bx = x2 + bai * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        by = y2 + bai * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        ex = x2 + bai * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        ey = y2 + bai * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
                         g.DrawLine(pen2b, ax, ay, bx, by)
                         g.DrawLine(pen2b, ex, ey, bx, by)
                     Else
-                        Select Case Math.Abs(vect)
+                        Select Case Math.Abs(kakudo)
                             Case <= 30
                                 bai = bai * 4 / 3
                                 ' When the angle is under 20 degrees, the label moves 40 pixels
                                 ' past the arc instead of 20, so it stays clear of the sides.
-                                If Math.Abs(vect) < 20 Then
+                                If Math.Abs(kakudo) < 20 Then
                                     c2 = bai + 40
                                 Else
                                     c2 = bai + 20
                                 End If
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             Case 30 To 50
                                 bai = bai - 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                             Case >= 50
                                 bai = bai * 3 / 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                         End Select
-                        ax = x2 + c2 * Math.Cos(((p1 + vect / 2) / 180 * Math.PI))
-                        ay = y2 + c2 * Math.Sin(((p1 + vect / 2) / 180 * Math.PI))
+                        ax = x2 + c2 * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
+                        ay = y2 + c2 * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
                         g.DrawString(st & "°", fnt2, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 2 '大きさを記述（与えられた文字列のまま書く）
@@ -534,60 +534,60 @@ Partial Public Class Form21
                     ' an arc and its text instead.
                     If st = "90" Then
                         bai = bai / 2
-                        ax = x2 + bai * Math.Cos(p1 / 180 * Math.PI)
-                        ay = y2 + bai * Math.Sin(p1 / 180 * Math.PI)
-                        bx = x2 + bai * 1.42 * Math.Cos((p1 + 45) / 180 * Math.PI)
-                        by = y2 + bai * 1.42 * Math.Sin((p1 + 45) / 180 * Math.PI)
-                        ex = x2 + bai * Math.Cos((p1 + vect) / 180 * Math.PI)
-                        ey = y2 + bai * Math.Sin((p1 + vect) / 180 * Math.PI)
+                        ax = x2 + bai * Math.Cos(kaishi / 180 * Math.PI)
+                        ay = y2 + bai * Math.Sin(kaishi / 180 * Math.PI)
+                        bx = x2 + bai * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        by = y2 + bai * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        ex = x2 + bai * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        ey = y2 + bai * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
                         g.DrawLine(pen2b, ax, ay, bx, by)
                         g.DrawLine(pen2b, ex, ey, bx, by)
                     Else
-                        Select Case Math.Abs(vect)
+                        Select Case Math.Abs(kakudo)
                             Case <= 30
                                 bai = bai * 4 / 3
-                                If Math.Abs(vect) < 20 Then
+                                If Math.Abs(kakudo) < 20 Then
                                     c2 = bai + 40
                                 Else
                                     c2 = bai + 20
                                 End If
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             Case 30 To 50
                                 bai = bai - 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                             Case >= 50
                                 bai = bai * 3 / 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                         End Select
-                        ax = x2 + c2 * Math.Cos(((p1 + vect / 2) / 180 * Math.PI))
-                        ay = y2 + c2 * Math.Sin(((p1 + vect / 2) / 180 * Math.PI))
+                        ax = x2 + c2 * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
+                        ay = y2 + c2 * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
                         g.DrawString(st, fnt2, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 3 '記号向け（小さい弧を描く）
-                    Select Case Math.Abs(vect)
+                    Select Case Math.Abs(kakudo)
                         Case <= 30
                             bai = bai * 4 / 3
-                            If Math.Abs(vect) < 20 Then
+                            If Math.Abs(kakudo) < 20 Then
                                 c2 = bai + 40
                             Else
                                 c2 = bai + 20
                             End If
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case 30 To 50
                             bai = bai - 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             c2 = bai + 20
                         Case >= 50
                             bai = bai * 3 / 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, p1, vect)
+                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             c2 = bai + 20
                     End Select
                     ' The symbol sits 5 pixels closer to the vertex than the labels in the other
                     ' modes. It is offset up and to the left so the text sits around that point.
-                    ax = x2 + (c2 - 5) * Math.Cos(((p1 + vect / 2) / 180 * Math.PI))
-                    ay = y2 + (c2 - 5) * Math.Sin(((p1 + vect / 2) / 180 * Math.PI))
+                    ax = x2 + (c2 - 5) * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
+                    ay = y2 + (c2 - 5) * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
                     g.DrawString(st, fnt, Brushes.Black, ax - 10, ay - 20)
             End Select
         End If
@@ -597,7 +597,7 @@ Partial Public Class Form21
         fnt.Dispose()
         ' The angle is rounded to a whole degree from 0 to 180. Math.Round rounds halves to even,
         ' so 90.5 becomes 90.
-        Return Math.Round(Math.Abs(vect))
+        Return Math.Round(Math.Abs(kakudo))
     End Function
 #End Region
 

@@ -506,38 +506,38 @@ Partial Public Class Form31
     ''' </summary>
     Public Function KakudegKigo2(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
         'x1,y1...点,x2,y2...中心,x3.y3...点
-        Dim SAKUKAKU As Single, YAKUKAKU As Single
-        Dim X As Single, Y As Single
+        Dim houkou1 As Single, houkou2 As Single
+        Dim shuuryou As Single, kaishi As Single
         Dim font1 As New Font("Times New Roman", 24)
-        Dim Len As Single
+        Dim kakudo As Single
         Dim AjustX As Integer, AjustY As Integer
-        SAKUKAKU = Atan2(y1 - y2, x1 - x2) * 180 / PI
-        YAKUKAKU = Atan2(y3 - y2, x3 - x2) * 180 / PI
+        houkou1 = Atan2(y1 - y2, x1 - x2) * 180 / PI
+        houkou2 = Atan2(y3 - y2, x3 - x2) * 180 / PI
 
         ' Atan2 gives -180..180. When the rays straddle ±180, adding 360 makes their average point
         ' between them. Example: -170 and 170 become 190 and 170, averaging 180.
-        If YAKUKAKU - SAKUKAKU > 180 Then
-            SAKUKAKU = 360 + SAKUKAKU
-        ElseIf SAKUKAKU - YAKUKAKU > 180 Then
-            YAKUKAKU = 360 + YAKUKAKU
+        If houkou2 - houkou1 > 180 Then
+            houkou1 = 360 + houkou1
+        ElseIf houkou1 - houkou2 > 180 Then
+            houkou2 = 360 + houkou2
         End If
 
-        If SAKUKAKU > YAKUKAKU Then
-            X = SAKUKAKU
-            Y = YAKUKAKU
-            Len = SAKUKAKU - YAKUKAKU
+        If houkou1 > houkou2 Then
+            shuuryou = houkou1
+            kaishi = houkou2
+            kakudo = houkou1 - houkou2
         Else
-            X = YAKUKAKU
-            Y = SAKUKAKU
-            Len = YAKUKAKU - SAKUKAKU
+            shuuryou = houkou2
+            kaishi = houkou1
+            kakudo = houkou2 - houkou1
         End If
         '位置取得
-        AjustX = x2 - 20 * Cos(((Y + X) / 2 / 180) * PI)
-        AjustY = y2 - 20 * Sin(((Y + X) / 2 / 180) * PI)
+        AjustX = x2 - 20 * Cos(((kaishi + shuuryou) / 2 / 180) * PI)
+        AjustY = y2 - 20 * Sin(((kaishi + shuuryou) / 2 / 180) * PI)
         '記号書き込み
         g2.DrawString(st, font1, Brushes.Black, AjustX - 15, AjustY - 15)
         font1.Dispose()
-        Return Math.Round(Math.Abs(Len))
+        Return Math.Round(Math.Abs(kakudo))
 
     End Function
     ' Members of the shared drawing routines in Zukei, on this form's own surfaces.

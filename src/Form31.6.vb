@@ -412,7 +412,7 @@ Partial Public Class Form31
     ''' (x1,y1) and (x3,y3). Returns the angle in whole degrees, 0 to 180.
     ''' </summary>
     Function Kakudeg(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, hyouji As Integer, st As String, kei As Boolean) As Integer
-        Dim p1!, p2!, sta!, hk!, kp1!, kp2!
+        Dim houkou1!, houkou2!, kakudo!, kaishi!, shuuryou!, kp2!
         Dim yp1 As Integer
         Dim yp2 As Integer
         Dim yp3 As Integer
@@ -429,25 +429,25 @@ Partial Public Class Form31
         joug = 40
         ' Directions are taken in screen coordinates with y pointing down, so they run clockwise,
         ' like the start and sweep angles of Graphics.DrawArc.
-        p1 = Math.Atan2(y1 - y2, x1 - x2) * 180 / Math.PI
-        p2 = Math.Atan2(y3 - y2, x3 - x2) * 180 / Math.PI
-        If p1 < 0 Then p1 = 360 + p1
-        If p2 < 0 Then p2 = 360 + p2
-        If p2 > p1 Then
-            sta = p2 - p1
-            hk = p1
-            kp1 = p2
+        houkou1 = Math.Atan2(y1 - y2, x1 - x2) * 180 / Math.PI
+        houkou2 = Math.Atan2(y3 - y2, x3 - x2) * 180 / Math.PI
+        If houkou1 < 0 Then houkou1 = 360 + houkou1
+        If houkou2 < 0 Then houkou2 = 360 + houkou2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         Else
-            sta = p1 - p2
-            hk = p2
-            kp1 = p1
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         End If
-        ' Keeps the smaller of the two angles. Example: p1 = 350 and p2 = 10 give sta = 340, so
-        ' sta becomes 20 and the arc starts at hk = -10, covering 350 to 10 across 0.
-        If sta > 180 Then
-            sta = 360 - sta
-            hk = kp1 - 360
-            kp1 = kp2
+        ' Keeps the smaller of the two angles. Example: houkou1 = 350 and houkou2 = 10 give kakudo = 340, so
+        ' kakudo becomes 20 and the arc starts at kaishi = -10, covering 350 to 10 across 0.
+        If kakudo > 180 Then
+            kakudo = 360 - kakudo
+            kaishi = shuuryou - 360
+            shuuryou = kp2
         End If
         If kei = True Then
             sto = st
@@ -456,58 +456,58 @@ Partial Public Class Form31
                 Case < 0
                 Case 0
                     '記号のみ表記１
-                    Select Case Math.Abs(sta)
+                    Select Case Math.Abs(kakudo)
                         Case <= 30
                             joug = joug * 4 / 3
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case 30 To 50
                             joug = joug - 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case >= 50
                             joug = joug * 3 / 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                     End Select
                 Case 1
                     '記号+度数表記 
                     '10度刻みの90度付近の時特別表記
-                    sto = Math.Round(Math.Abs(sta)).ToString
+                    sto = Math.Round(Math.Abs(kakudo)).ToString
                     ' Right angles get a square corner instead of an arc. Two points lie 20 px
-                    ' along the rays at hk and hk+sta, and the corner lies 20*1.42, about 20*√2,
-                    ' along hk+45. That direction is the bisector only when sta is near 90.
+                    ' along the rays at kaishi and kaishi+kakudo, and the corner lies 20*1.42, about 20*√2,
+                    ' along kaishi+45. That direction is the bisector only when kakudo is near 90.
                     If sto = "90" Then
                         joug = joug / 2
-                        yp1 = x2 + joug * Math.Cos(hk / 180 * Math.PI)
-                        yp2 = y2 + joug * Math.Sin(hk / 180 * Math.PI)
-                        yp3 = x2 + joug * 1.42 * Math.Cos((hk + 45) / 180 * Math.PI)
-                        yp4 = y2 + joug * 1.42 * Math.Sin((hk + 45) / 180 * Math.PI)
-                        yp5 = x2 + joug * Math.Cos((hk + sta) / 180 * Math.PI)
-                        yp6 = y2 + joug * Math.Sin((hk + sta) / 180 * Math.PI)
+                        yp1 = x2 + joug * Math.Cos(kaishi / 180 * Math.PI)
+                        yp2 = y2 + joug * Math.Sin(kaishi / 180 * Math.PI)
+                        yp3 = x2 + joug * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        yp4 = y2 + joug * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        yp5 = x2 + joug * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        yp6 = y2 + joug * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
                         g.DrawLine(pen1, yp1, yp2, yp3, yp4)
                         g.DrawLine(pen1, yp5, yp6, yp3, yp4)
                     Else
-                        Select Case Math.Abs(sta)
+                        Select Case Math.Abs(kakudo)
                             Case <= 30
                                 joug = joug * 4 / 3
-                                If Math.Abs(sta) < 20 Then
+                                If Math.Abs(kakudo) < 20 Then
                                     p3 = joug + 40
                                 Else
                                     p3 = joug + 20
                                 End If
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             Case 30 To 50
                                 joug = joug - 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                             Case >= 50
                                 joug = joug * 3 / 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                         End Select
-                        ' The label goes on the bisector hk + sta/2 at distance p3 from the
+                        ' The label goes on the bisector kaishi + kakudo/2 at distance p3 from the
                         ' vertex. The -15 and -9 shift the text's top-left corner so the string
                         ' sits near that point.
-                        yp1 = x2 + p3 * Math.Cos((hk + sta / 2) / 180 * Math.PI)
-                        yp2 = y2 + p3 * Math.Sin((hk + sta / 2) / 180 * Math.PI)
+                        yp1 = x2 + p3 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                        yp2 = y2 + p3 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                         g.DrawString(sto + "°", font1, Brushes.Black, yp1 - 15, yp2 - 9)
                     End If
                 Case 2
@@ -517,59 +517,59 @@ Partial Public Class Form31
                     ' square mark appears only when st is exactly "90".
                     If sto = "90" Then
                         joug = joug / 2
-                        yp1 = x2 + joug * Math.Cos(hk / 180 * Math.PI)
-                        yp2 = y2 + joug * Math.Sin(hk / 180 * Math.PI)
-                        yp3 = x2 + joug * 1.42 * Math.Cos((hk + 45) / 180 * Math.PI)
-                        yp4 = y2 + joug * 1.42 * Math.Sin((hk + 45) / 180 * Math.PI)
-                        yp5 = x2 + joug * Math.Cos((hk + sta) / 180 * Math.PI)
-                        yp6 = y2 + joug * Math.Sin((hk + sta) / 180 * Math.PI)
+                        yp1 = x2 + joug * Math.Cos(kaishi / 180 * Math.PI)
+                        yp2 = y2 + joug * Math.Sin(kaishi / 180 * Math.PI)
+                        yp3 = x2 + joug * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        yp4 = y2 + joug * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        yp5 = x2 + joug * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        yp6 = y2 + joug * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
                         g.DrawLine(pen1, yp1, yp2, yp3, yp4)
                         g.DrawLine(pen1, yp5, yp6, yp3, yp4)
                     Else
-                        Select Case Math.Abs(sta)
+                        Select Case Math.Abs(kakudo)
                             Case <= 30
                                 joug = joug * 4 / 3
-                                If Math.Abs(sta) < 20 Then
+                                If Math.Abs(kakudo) < 20 Then
                                     p3 = joug + 40
                                 Else
                                     p3 = joug + 20
                                 End If
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             Case 30 To 50
                                 joug = joug - 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                             Case >= 50
                                 joug = joug * 3 / 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                         End Select
-                        yp1 = x2 + p3 * Math.Cos((hk + sta / 2) / 180 * Math.PI)
-                        yp2 = y2 + p3 * Math.Sin((hk + sta / 2) / 180 * Math.PI)
+                        yp1 = x2 + p3 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                        yp2 = y2 + p3 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                         g.DrawString(sto, font1, Brushes.Black, yp1 - 15, yp2 - 9)
                     End If
                 Case 3
-                    Select Case Math.Abs(sta)
+                    Select Case Math.Abs(kakudo)
                         Case <= 30
                             joug = joug * 4 / 3
-                            If Math.Abs(sta) < 20 Then
+                            If Math.Abs(kakudo) < 20 Then
                                 p3 = joug + 40
                             Else
                                 p3 = joug + 20
                             End If
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case 30 To 50
                             joug = joug - 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             p3 = joug + 20
                         Case >= 50
                             joug = joug * 3 / 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, hk, sta)
+                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             p3 = joug + 20
                     End Select
                     sto = st
-                    yp1 = x2 + (p3 - 5) * Math.Cos((hk + sta / 2) / 180 * Math.PI)
-                    yp2 = y2 + (p3 - 5) * Math.Sin((hk + sta / 2) / 180 * Math.PI)
+                    yp1 = x2 + (p3 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                    yp2 = y2 + (p3 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                     g.DrawString(sto, font2, Brushes.Black, yp1 - 10, yp2 - 20)
             End Select
         End If
@@ -577,7 +577,7 @@ Partial Public Class Form31
         font1.Dispose()
         font2.Dispose()
         ' Math.Round rounds halves to even, so 44.5 degrees returns 44.
-        Return Math.Round(Math.Abs(sta))
+        Return Math.Round(Math.Abs(kakudo))
     End Function
 
 End Class

@@ -510,8 +510,8 @@ Partial Public Class Form41
         Dim myPen As New Pen(Color.Black, 2)
         Dim fnt18 As New Font("ＭＳ Ｐゴシック", 18)
         Dim kk As New Font("times New Roman", 24, FontStyle.Italic)
-        Dim kdo1, kdo2 As Single
-        Dim kousa, xx1, yy1, xx2 As Single
+        Dim houkou1, houkou2 As Single
+        Dim kakudo, kaishi, yy1, shuuryou As Single
         Dim st1 As String
         Dim xx, yyy, yy0, hankei As Integer
         Dim kx1, ky1, kx2, ky2 As Integer
@@ -520,28 +520,28 @@ Partial Public Class Form41
         hankei = 40
         ' Directions of the two rays from the vertex (x2, y2). Screen y grows downward, so these
         ' angles run clockwise, the same way DrawArc measures start and sweep.
-        kdo1 = CSng(Atan2(y1 - y2, x1 - x2) * 180 / PI)
-        kdo2 = CSng(Atan2(y3 - y2, x3 - x2) * 180 / PI)
+        houkou1 = CSng(Atan2(y1 - y2, x1 - x2) * 180 / PI)
+        houkou2 = CSng(Atan2(y3 - y2, x3 - x2) * 180 / PI)
 
         '２元で大きい方が基準
-        If kdo1 < 0 Then
-            kdo1 = 360 + kdo1
+        If houkou1 < 0 Then
+            houkou1 = 360 + houkou1
         End If
-        If kdo2 < 0 Then
-            kdo2 = 360 + kdo2
+        If houkou2 < 0 Then
+            houkou2 = 360 + houkou2
         End If
 
-        If kdo2 > kdo1 Then
-            kousa = kdo2 - kdo1 : xx1 = kdo1 : xx2 = kdo2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1 : kaishi = houkou1 : shuuryou = houkou2
         Else
-            kousa = kdo1 - kdo2 : xx1 = kdo2 : xx2 = kdo1
+            kakudo = houkou1 - houkou2 : kaishi = houkou2 : shuuryou = houkou1
         End If
 
 
         ' Everything after Then on this line runs only for a reflex result. The sweep becomes 360
-        ' - kousa and the arc starts at the larger direction minus 360. Example: directions 10 and
-        ' 350 give kousa 340, which becomes a 20° sweep starting at -10.
-        If kousa > 180 Then kousa = 360 - kousa : xx1 = xx2 - 360 : xx2 = yy1
+        ' - kakudo and the arc starts at the larger direction minus 360. Example: directions 10 and
+        ' 350 give kakudo 340, which becomes a 20° sweep starting at -10.
+        If kakudo > 180 Then kakudo = 360 - kakudo : kaishi = shuuryou - 360 : shuuryou = yy1
         If kei = True Then
             st1 = st
             Select Case hyouji
@@ -550,53 +550,53 @@ Partial Public Class Form41
                     ' Smaller angles get a larger arc so it stays visible: radius 53 up to 30°, 35
                     ' from 30 to 50°, otherwise 24. The first matching Case wins, so exactly 30
                     ' takes the first branch and exactly 50 the second.
-                    Select Case Math.Abs(kousa)
+                    Select Case Math.Abs(kakudo)
                         Case Is <= 30
                             hankei = hankei * 4 / 3
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case 30 To 50
                             hankei = hankei - 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case Is >= 50
                             hankei = hankei * 3 / 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                     End Select
                 Case Is = 1
-                    st1 = Math.Round(Math.Abs(kousa)).ToString()
+                    st1 = Math.Round(Math.Abs(kakudo)).ToString()
                     ' A rounded 90 is shown as a square mark instead of an arc. Its two 20-pixel
                     ' legs lie along the rays and meet at the corner 20*1.42 pixels out along the
                     ' 45° bisector.
                     If st1 = "90" Then
                         hankei = hankei / 2
-                        xx = CInt(x2 + hankei * Math.Cos(xx1 / 180 * Math.PI))
-                        yyy = CInt(y2 + hankei * Math.Sin(xx1 / 180 * Math.PI))
-                        kx1 = CInt(x2 + hankei * 1.42 * Math.Cos((xx1 + 45) / 180 * Math.PI))
-                        ky1 = CInt(y2 + hankei * 1.42 * Math.Sin((xx1 + 45) / 180 * Math.PI))
-                        kx2 = CInt(x2 + hankei * Math.Cos((xx1 + kousa) / 180 * Math.PI))
-                        ky2 = CInt(y2 + hankei * Math.Sin((xx1 + kousa) / 180 * Math.PI))
+                        xx = CInt(x2 + hankei * Math.Cos(kaishi / 180 * Math.PI))
+                        yyy = CInt(y2 + hankei * Math.Sin(kaishi / 180 * Math.PI))
+                        kx1 = CInt(x2 + hankei * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI))
+                        ky1 = CInt(y2 + hankei * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI))
+                        kx2 = CInt(x2 + hankei * Math.Cos((kaishi + kakudo) / 180 * Math.PI))
+                        ky2 = CInt(y2 + hankei * Math.Sin((kaishi + kakudo) / 180 * Math.PI))
 
                         g.DrawLine(myPen, xx, yyy, kx1, ky1)
                         g.DrawLine(myPen, kx2, ky2, kx1, ky1)
                     Else
-                        Select Case Math.Abs(kousa)
+                        Select Case Math.Abs(kakudo)
                             Case Is <= 30
                                 hankei = hankei * 4 / 3
                                 ' For a narrow angle the label is placed 40 pixels beyond the arc
                                 ' instead of 20, so it clears both sides.
-                                If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             Case 30 To 50
                                 hankei = hankei - 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                             Case Is >= 50
                                 hankei = hankei * 3 / 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                         End Select
 
-                        xx = CInt(x2 + yy0 * Math.Cos((xx1 + kousa / 2) / 180 * Math.PI))
-                        yyy = CInt(y2 + yy0 * Math.Sin((xx1 + kousa / 2) / 180 * Math.PI))
+                        xx = CInt(x2 + yy0 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI))
+                        yyy = CInt(y2 + yy0 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI))
 
                         ' The -15 and -9 offsets roughly centre the 18-point text on the point
                         ' along the bisector.
@@ -610,55 +610,55 @@ Partial Public Class Form41
                     ' st "90" draws it whatever the angle is.
                     If st1 = "90" Then
                         hankei = hankei / 2
-                        xx = CInt(x2 + hankei * Math.Cos(xx1 / 180 * Math.PI))
-                        yyy = CInt(y2 + hankei * Math.Sin(xx1 / 180 * Math.PI))
-                        kx1 = CInt(x2 + hankei * 1.42 * Math.Cos((xx1 + 45) / 180 * Math.PI))
-                        ky1 = CInt(y2 + hankei * 1.42 * Math.Sin((xx1 + 45) / 180 * Math.PI))
-                        kx2 = CInt(x2 + hankei * Math.Cos((xx1 + kousa) / 180 * Math.PI))
-                        ky2 = CInt(y2 + hankei * Math.Sin((xx1 + kousa) / 180 * Math.PI))
+                        xx = CInt(x2 + hankei * Math.Cos(kaishi / 180 * Math.PI))
+                        yyy = CInt(y2 + hankei * Math.Sin(kaishi / 180 * Math.PI))
+                        kx1 = CInt(x2 + hankei * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI))
+                        ky1 = CInt(y2 + hankei * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI))
+                        kx2 = CInt(x2 + hankei * Math.Cos((kaishi + kakudo) / 180 * Math.PI))
+                        ky2 = CInt(y2 + hankei * Math.Sin((kaishi + kakudo) / 180 * Math.PI))
 
                         g.DrawLine(myPen, xx, yyy, kx1, ky1)
                         g.DrawLine(myPen, kx2, ky2, kx1, ky1)
                     Else
-                        Select Case Math.Abs(kousa)
+                        Select Case Math.Abs(kakudo)
                             Case Is <= 30
                                 hankei = hankei * 4 / 3
-                                If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             Case 30 To 50
                                 hankei = hankei - 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                             Case Is >= 50
                                 hankei = hankei * 3 / 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                         End Select
 
-                        xx = CInt(x2 + yy0 * Math.Cos((xx1 + kousa / 2) / 180 * Math.PI))
-                        yyy = CInt(y2 + yy0 * Math.Sin((xx1 + kousa / 2) / 180 * Math.PI))
+                        xx = CInt(x2 + yy0 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI))
+                        yyy = CInt(y2 + yy0 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI))
 
                         g.DrawString(st1, fnt18, Brushes.Black, xx - 15, yyy - 9)
 
                     End If
                 Case Is = 3
-                    Select Case Math.Abs(kousa)
+                    Select Case Math.Abs(kakudo)
                         Case Is <= 30
                             hankei = hankei * 4 / 3
-                            If Math.Abs(kousa) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case 30 To 50
                             hankei = hankei - 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             yy0 = hankei + 20
                         Case Is >= 50
                             hankei = hankei * 3 / 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, xx1, kousa)
+                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             yy0 = hankei + 20
                     End Select
                     st1 = st
-                    xx = CInt(x2 + (yy0 - 5) * Math.Cos((xx1 + kousa / 2) / 180 * Math.PI))
-                    yyy = CInt(y2 + (yy0 - 5) * Math.Sin((xx1 + kousa / 2) / 180 * Math.PI))
+                    xx = CInt(x2 + (yy0 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI))
+                    yyy = CInt(y2 + (yy0 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI))
                     g.DrawString(st1, kk, Brushes.Black, xx - 10, yyy - 20)
             End Select
 
@@ -667,7 +667,7 @@ Partial Public Class Form41
         fnt18.Dispose()
         kk.Dispose()
         ' Math.Round rounds halves to even: 44.5 becomes 44 and 45.5 becomes 46.
-        k = Math.Round(Math.Abs(kousa))
+        k = Math.Round(Math.Abs(kakudo))
         Return CInt(k)
     End Function
 

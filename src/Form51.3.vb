@@ -556,7 +556,7 @@ Partial Public Class Form51
         '2:記号のみ
         '3:両方
 
-        Dim x, y, k, ka, ko, ko1, ko2 As Single
+        Dim x, y, kakudo, shuuryou, kaishi, houkou1, houkou2 As Single
         Dim hoso As New Pen(Color.Black, 2)
         Dim f As New Font("ＭＳ Ｐゴシック", 18)
         Dim myFont As New Font("times New Roman", 24, FontStyle.Italic)
@@ -565,30 +565,30 @@ Partial Public Class Form51
         Dim r As Integer = 40
 
         ' With y growing downward, Atan2 angles run clockwise on screen. DrawArc also sweeps
-        ' clockwise for a positive sweep, so ko and k can be passed straight to it.
-        ko1 = Atan2(y1 - y2, x1 - x2) * 180 / PI
-        ko2 = Atan2(y3 - y2, x3 - x2) * 180 / PI
+        ' clockwise for a positive sweep, so kaishi and kakudo can be passed straight to it.
+        houkou1 = Atan2(y1 - y2, x1 - x2) * 180 / PI
+        houkou2 = Atan2(y3 - y2, x3 - x2) * 180 / PI
 
         ' Brings both directions into 0 to 360 so the difference below is the gap between them.
-        If ko1 < 0 Then ko1 = 360 + ko1
-        If ko2 < 0 Then ko2 = 360 + ko2
+        If houkou1 < 0 Then houkou1 = 360 + houkou1
+        If houkou2 < 0 Then houkou2 = 360 + houkou2
 
-        If ko2 > ko1 Then
-            k = ko2 - ko1
-            ko = ko1
-            ka = ko2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         Else
-            k = ko1 - ko2
-            ko = ko2
-            ka = ko1
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         End If
 
         ' Keeps the inner angle of at most 180 by starting from the larger direction instead.
-        ' Example: ko1 = 350 and ko2 = 20 give k = 330, so the arc starts at -10 and sweeps 30.
-        If k > 180 Then
-            k = 360 - k
-            ko = ka - 360
-            ka = ko
+        ' Example: houkou1 = 350 and houkou2 = 20 give kakudo = 330, so the arc starts at -10 and sweeps 30.
+        If kakudo > 180 Then
+            kakudo = 360 - kakudo
+            kaishi = shuuryou - 360
+            shuuryou = kaishi
         End If
 
 
@@ -605,35 +605,35 @@ Partial Public Class Form51
                     ' Smaller angles get a larger arc so it stays visible. Up to 30 gives r = 53,
                     ' over 30 up to 50 gives 35, and above 50 gives 24. An angle of exactly 30 or
                     ' 50 takes the first case that matches.
-                    Select Case CSng(Abs(k))
+                    Select Case CSng(Abs(kakudo))
                         Case Is <= 30
                             r = r * 4 / 3
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case 30 To 50
                             r = r - 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case Is >= 50
                             r = r * 3 / 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                     End Select
 
                 Case Is = 1      '線で表示
-                    c = Round(Abs(k)).ToString
-                    ' k is rounded to a whole degree first, so any angle from 89.5 to 90.5 gets
+                    c = Round(Abs(kakudo)).ToString
+                    ' kakudo is rounded to a whole degree first, so any angle from 89.5 to 90.5 gets
                     ' the square mark instead of an arc and a number.
                     If c = "90" Then    '90°の場合
 
                         '線を描く。 (x2,y2)を中心に回転で求める。
                         r = r / 2
-                        o1 = x2 + r * Math.Cos(ko / 180 * Math.PI)
-                        o2 = y2 + r * Math.Sin(ko / 180 * Math.PI)
-                        ' Square mark: points 20 out along ko and along ko+k, joined through a
-                        ' point 20*1.42 out on ko+45. That point is the far corner of a 20 pixel
-                        ' square only when k is about 90.
-                        o3 = x2 + r * 1.42 * Math.Cos((ko + 45) / 180 * Math.PI)
-                        o4 = y2 + r * 1.42 * Math.Sin((ko + 45) / 180 * Math.PI)
-                        r1 = x2 + r * Math.Cos((ko + k) / 180 * Math.PI)
-                        r2 = y2 + r * Math.Sin((ko + k) / 180 * Math.PI)
+                        o1 = x2 + r * Math.Cos(kaishi / 180 * Math.PI)
+                        o2 = y2 + r * Math.Sin(kaishi / 180 * Math.PI)
+                        ' Square mark: points 20 out along kaishi and along kaishi+kakudo, joined through a
+                        ' point 20*1.42 out on kaishi+45. That point is the far corner of a 20 pixel
+                        ' square only when kakudo is about 90.
+                        o3 = x2 + r * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        o4 = y2 + r * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        r1 = x2 + r * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        r2 = y2 + r * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
 
                         g.DrawLine(hoso, o1, o2, o3, o4)
                         g.DrawLine(hoso, r1, r2, o3, o4)
@@ -642,28 +642,28 @@ Partial Public Class Form51
                     Else
                         '線で表示　小文字・・・・・・数字と縦線を同じ場所に打つ
                         '円で調整し、少し大きくしておく
-                        Select Case Abs(k)
+                        Select Case Abs(kakudo)
                             Case Is <= 30
                                 r = r * 4 / 3
                                 ' Narrow angles push the text farther from the corner so it clears
                                 ' the arc.
-                                If Abs(k) < 20 Then
+                                If Abs(kakudo) < 20 Then
                                     r1 = r + 40
                                 Else
                                     r1 = r + 20
                                 End If
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             Case 30 To 50
                                 r = r - 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                             Case Is >= 50
                                 r = r * 3 / 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                         End Select
-                        o1 = x2 + r1 * Math.Cos((ko + k / 2) / 180 * Math.PI)
-                        o2 = y2 + r1 * Math.Sin((ko + k / 2) / 180 * Math.PI)
+                        o1 = x2 + r1 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                        o2 = y2 + r1 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                         g.DrawString(c + "°", f, Brushes.Black, o1 - 15, o2 - 9)
 
 
@@ -678,12 +678,12 @@ Partial Public Class Form51
 
                         '線を描く。 (x2,y2)を中心に回転で求める。
                         r = r / 2
-                        o1 = x2 + r * Math.Cos(ko / 180 * Math.PI)
-                        o2 = y2 + r * Math.Sin(ko / 180 * Math.PI)
-                        o3 = x2 + r * 1.42 * Math.Cos((ko + 45) / 180 * Math.PI)
-                        o4 = y2 + r * 1.42 * Math.Sin((ko + 45) / 180 * Math.PI)
-                        r1 = x2 + r * Math.Cos((ko + k) / 180 * Math.PI)
-                        r2 = y2 + r * Math.Sin((ko + k) / 180 * Math.PI)
+                        o1 = x2 + r * Math.Cos(kaishi / 180 * Math.PI)
+                        o2 = y2 + r * Math.Sin(kaishi / 180 * Math.PI)
+                        o3 = x2 + r * 1.42 * Math.Cos((kaishi + 45) / 180 * Math.PI)
+                        o4 = y2 + r * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
+                        r1 = x2 + r * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
+                        r2 = y2 + r * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
 
                         g.DrawLine(hoso, o1, o2, o3, o4)
                         g.DrawLine(hoso, r1, r2, o3, o4)
@@ -692,56 +692,56 @@ Partial Public Class Form51
                     Else
                         '記号で表示 大文字・・・・・・・数字の向きが垂線の向きに沿う
                         '円で調整し、少し大きくしておく
-                        Select Case Abs(k)
+                        Select Case Abs(kakudo)
                             Case Is <= 30
                                 r = r * 4 / 3
-                                If Abs(k) < 20 Then
+                                If Abs(kakudo) < 20 Then
                                     r1 = r + 40
                                 Else
                                     r1 = r + 20
                                 End If
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             Case 30 To 50
                                 r = r - 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                             Case Is >= 50
                                 r = r * 3 / 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                         End Select
 
-                        o1 = x2 + r1 * Math.Cos((ko + k / 2) / 180 * Math.PI)
-                        o2 = y2 + r1 * Math.Sin((ko + k / 2) / 180 * Math.PI)
+                        o1 = x2 + r1 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                        o2 = y2 + r1 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                         g.DrawString(c, f, Brushes.Black, o1 - 15, o2 - 9)
 
                     End If
 
                 Case Is = 3    '線も記号も数字も表示
-                    Select Case CSng(Abs(k))
+                    Select Case CSng(Abs(kakudo))
                         Case Is <= 30
                             r = r * 4 / 3
-                            If Abs(k) < 20 Then
+                            If Abs(kakudo) < 20 Then
                                 r1 = r + 40
                             Else
                                 r1 = r + 20
                             End If
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case 30 To 50
                             r = r - 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             r1 = r + 20
                         Case Is >= 50
                             r = r * 3 / 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, ko, k)
+                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             r1 = r + 20
                     End Select
 
                     ' Unlike cases 1 and 2, this case never draws a square mark; st is always
                     ' written in the italic font.
                     c = st
-                    o1 = x2 + (r1 - 5) * Math.Cos((ko + k / 2) / 180 * Math.PI)
-                    o2 = y2 + (r1 - 5) * Math.Sin((ko + k / 2) / 180 * Math.PI)
+                    o1 = x2 + (r1 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
+                    o2 = y2 + (r1 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
                     g.DrawString(c, myFont, Brushes.Black, o1 - 10, o2 - 20)
 
             End Select
@@ -752,7 +752,7 @@ Partial Public Class Form51
         f.Dispose()
 
         myFont.Dispose()
-        Return CInt(Abs(k)) '角度を返す
+        Return CInt(Abs(kakudo)) '角度を返す
     End Function
 
     ' Members of the shared drawing routines in Zukei, on this form's own surfaces.

@@ -55,7 +55,7 @@ Module Zukei
     ''' with computed degrees, 2 with st, 3 with st in italic; 1 and 2 draw a corner mark at 90.
     ''' </summary>
     Public Function Kakudeg2(ByVal g2 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
-        Dim ang1, ang2, ang, st1, st2 As Single
+        Dim houkou1, houkou2, kakudo, kaishi, shuuryou As Single
         Dim stx, sty, xx, yy, xxx, xxxx, numx, numy, gao, mas As Integer
         Dim scst As String
 
@@ -77,24 +77,24 @@ Module Zukei
 
         ' Screen y grows downward, so these Atan2 angles run clockwise, the same direction DrawArc
         ' uses.
-        ang1 = CSng(System.Math.Atan2(y1 - y2, x1 - x2) * 180 / System.Math.PI)
-        ang2 = CSng(System.Math.Atan2(y3 - y2, x3 - x2) * 180 / System.Math.PI)
-        If ang1 < 0 Then ang1 = 360 + ang1
-        If ang2 < 0 Then ang2 = 360 + ang2
-        If ang2 > ang1 Then
-            ang = ang2 - ang1
-            st1 = ang1
-            st2 = ang2
+        houkou1 = CSng(System.Math.Atan2(y1 - y2, x1 - x2) * 180 / System.Math.PI)
+        houkou2 = CSng(System.Math.Atan2(y3 - y2, x3 - x2) * 180 / System.Math.PI)
+        If houkou1 < 0 Then houkou1 = 360 + houkou1
+        If houkou2 < 0 Then houkou2 = 360 + houkou2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         Else
-            ang = ang1 - ang2
-            st1 = ang2
-            st2 = ang1
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         End If
         ' A sweep over 180 would cover the outside of the angle, so the arc starts from the larger
         ' direction minus 360. Example: directions 350 and 10 give a sweep of 20 starting at -10.
-        If ang > 180 Then
-            ang = 360 - ang
-            st1 = st2 - 360
+        If kakudo > 180 Then
+            kakudo = 360 - kakudo
+            kaishi = shuuryou - 360
         End If
         If kei = True Then
             scst = st
@@ -105,119 +105,119 @@ Module Zukei
                     ' The first matching Case wins, so exactly 30 takes the first branch and
                     ' exactly 50 the second. Narrow angles get the larger radius (53 from 40) so
                     ' the arc clears the sides; wide ones drop to 24.
-                    Select Case System.Math.Abs(ang)
+                    Select Case System.Math.Abs(kakudo)
                         Case Is <= 30
                             numy = CInt(numy * 4 / 3)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case 30 To 50
                             numy = numy - 5
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case Is >= 50
                             numy = CInt(numy * 3 / 5)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                     End Select
                 Case 1
-                    scst = System.Math.Round(System.Math.Abs(ang)).ToString
+                    scst = System.Math.Round(System.Math.Abs(kakudo)).ToString
                     If scst = "90" Then     '90度の場合（直角マーク）
                         ' Half the radius along each side, with the corner about √2 times that
-                        ' along st1+45, which is the bisector only for a 90 sweep.
+                        ' along kaishi+45, which is the bisector only for a 90 sweep.
                         numy = CInt(numy / 2)
-                        xx = CInt(x2 + numy * System.Math.Cos(st1 / 180 * System.Math.PI))
-                        yy = CInt(y2 + numy * System.Math.Sin(st1 / 180 * System.Math.PI))
-                        xxx = CInt(x2 + numy * 1.42 * System.Math.Cos((st1 + 45) / 180 * System.Math.PI))
-                        xxxx = CInt(y2 + numy * 1.42 * System.Math.Sin((st1 + 45) / 180 * System.Math.PI))
+                        xx = CInt(x2 + numy * System.Math.Cos(kaishi / 180 * System.Math.PI))
+                        yy = CInt(y2 + numy * System.Math.Sin(kaishi / 180 * System.Math.PI))
+                        xxx = CInt(x2 + numy * 1.42 * System.Math.Cos((kaishi + 45) / 180 * System.Math.PI))
+                        xxxx = CInt(y2 + numy * 1.42 * System.Math.Sin((kaishi + 45) / 180 * System.Math.PI))
                         ' numx must be taken before numy is overwritten; the right side of the
                         ' next line still reads the old radius.
-                        numx = CInt(x2 + numy * System.Math.Cos((st1 + ang) / 180 * System.Math.PI))
-                        numy = CInt(y2 + numy * System.Math.Sin((st1 + ang) / 180 * System.Math.PI))
+                        numx = CInt(x2 + numy * System.Math.Cos((kaishi + kakudo) / 180 * System.Math.PI))
+                        numy = CInt(y2 + numy * System.Math.Sin((kaishi + kakudo) / 180 * System.Math.PI))
                         g2.DrawLine(p, xx, yy, xxx, xxxx)
                         g2.DrawLine(p, numx, numy, xxx, xxxx)
 
                     Else
-                        Select Case System.Math.Abs(ang)
+                        Select Case System.Math.Abs(kakudo)
                             Case Is <= 30
                                 numy = CInt(numy * 4 / 3)
-                                If System.Math.Abs(ang) < 20 Then
+                                If System.Math.Abs(kakudo) < 20 Then
                                     numx = numy + 40
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
                                 End If
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             Case 30 To 50
                                 numy = numy - 5
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                             Case Is >= 50
                                 numy = CInt(numy * 3 / 5)
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                         End Select
 
                         ' The label sits numx out along the arc's bisector; gao and mas pull it
                         ' back by about half the text box.
-                        stx = CInt(x2 + numx * System.Math.Cos((st1 + (ang / 2)) / 180 * System.Math.PI))
-                        sty = CInt(y2 + numx * System.Math.Sin((st1 + (ang / 2)) / 180 * System.Math.PI))
+                        stx = CInt(x2 + numx * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
+                        sty = CInt(y2 + numx * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                         g2.DrawString(scst + "°", f, Brushes.Black, stx - gao, sty - mas)
                     End If
                 Case 2
                     scst = st
                     If scst = "90°" Then    '90度の場合（直角マーク）
                         numy = CInt(numy / 2)
-                        xx = CInt(x2 + numy * System.Math.Cos(st1 / 180 * System.Math.PI))
-                        yy = CInt(y2 + numy * System.Math.Sin(st1 / 180 * System.Math.PI))
-                        xxx = CInt(x2 + numy * 1.42 * System.Math.Cos((st1 + 45) / 180 * System.Math.PI))
-                        xxxx = CInt(y2 + numy * 1.42 * System.Math.Sin((st1 + 45) / 180 * System.Math.PI))
-                        numx = CInt(x2 + numy * System.Math.Cos((st1 + ang) / 180 * System.Math.PI))
-                        numy = CInt(y2 + numy * System.Math.Sin((st1 + ang) / 180 * System.Math.PI))
+                        xx = CInt(x2 + numy * System.Math.Cos(kaishi / 180 * System.Math.PI))
+                        yy = CInt(y2 + numy * System.Math.Sin(kaishi / 180 * System.Math.PI))
+                        xxx = CInt(x2 + numy * 1.42 * System.Math.Cos((kaishi + 45) / 180 * System.Math.PI))
+                        xxxx = CInt(y2 + numy * 1.42 * System.Math.Sin((kaishi + 45) / 180 * System.Math.PI))
+                        numx = CInt(x2 + numy * System.Math.Cos((kaishi + kakudo) / 180 * System.Math.PI))
+                        numy = CInt(y2 + numy * System.Math.Sin((kaishi + kakudo) / 180 * System.Math.PI))
                         g2.DrawLine(p, xx, yy, xxx, xxxx)
                         g2.DrawLine(p, numx, numy, xxx, xxxx)
 
                     Else        '90度でない場合（数値記入）
-                        Select Case System.Math.Abs(ang)
+                        Select Case System.Math.Abs(kakudo)
                             Case Is <= 30
                                 numy = CInt(numy * 4 / 3)
-                                If System.Math.Abs(ang) < 20 Then
+                                If System.Math.Abs(kakudo) < 20 Then
                                     numx = numy + 40
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
                                 End If
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             Case 30 To 50
                                 numy = numy - 5
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                             Case Is >= 50
                                 numy = CInt(numy * 3 / 5)
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                         End Select
 
-                        stx = CInt(x2 + numx * System.Math.Cos((st1 + (ang / 2)) / 180 * System.Math.PI))
-                        sty = CInt(y2 + numx * System.Math.Sin((st1 + (ang / 2)) / 180 * System.Math.PI))
+                        stx = CInt(x2 + numx * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
+                        sty = CInt(y2 + numx * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                         g2.DrawString(scst, f, Brushes.Black, stx - gao, sty - mas)
                     End If
                 Case 3
-                    Select Case System.Math.Abs(ang)
+                    Select Case System.Math.Abs(kakudo)
                         Case Is <= 30
                             numy = CInt(numy * 4 / 3)
-                            If System.Math.Abs(ang) < 20 Then
+                            If System.Math.Abs(kakudo) < 20 Then
                                 numx = numy + 40
                             Else
                                 numx = numy + 20
                             End If
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case 30 To 50
                             numy = numy - 5
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             numx = numy + 20
                         Case Is >= 50
                             numy = CInt(numy * 3 / 5)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, st1, ang)
+                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             numx = numy + 20
                     End Select
                     scst = st
-                    stx = CInt(x2 + (numx - 5) * System.Math.Cos((st1 + (ang / 2)) / 180 * System.Math.PI))
-                    sty = CInt(y2 + (numx - 5) * System.Math.Sin((st1 + (ang / 2)) / 180 * System.Math.PI))
+                    stx = CInt(x2 + (numx - 5) * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
+                    sty = CInt(y2 + (numx - 5) * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                     g2.DrawString(scst, f2, Brushes.Black, stx - 10, sty - 20)
             End Select
         End If
@@ -226,7 +226,7 @@ Module Zukei
         f.Dispose()
         f2.Dispose()
         ' Returned whether or not anything was drawn, so kei False serves as a pure measurement.
-        Return CInt(System.Math.Round(System.Math.Abs(ang)))
+        Return CInt(System.Math.Round(System.Math.Abs(kakudo)))
     End Function
 
     ''' <summary>
@@ -805,7 +805,7 @@ Module Zukei
     ''' with st in italic. At 90, 1 and 2 draw a right-angle mark instead.
     ''' </summary>
     Public Function Kakudeg22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
-        Dim deg1, deg2, deg3, deg4, deg5 As Single
+        Dim kakudo, houkou1, houkou2, kaishi, shuuryou As Single
         Dim tate As String
         Dim kakukei As Integer
         Dim kx1, ky1, kx2, ky2, kx3, ky3 As Integer
@@ -828,24 +828,24 @@ Module Zukei
 
         ' With y pointing down, Atan2 bearings run clockwise like DrawArc angles, so they pass on
         ' unchanged.
-        deg2 = CSng(Atan2((y1 - y2), (x1 - x2)) * 180 / PI)
-        deg3 = CSng(Atan2((y3 - y2), (x3 - x2)) * 180 / PI)
-        If deg2 < 0 Then deg2 = 360 + deg2
-        If deg3 < 0 Then deg3 = 360 + deg3
-        If deg3 > deg2 Then
-            deg1 = deg3 - deg2
-            deg4 = deg2
-            deg5 = deg3
+        houkou1 = CSng(Atan2((y1 - y2), (x1 - x2)) * 180 / PI)
+        houkou2 = CSng(Atan2((y3 - y2), (x3 - x2)) * 180 / PI)
+        If houkou1 < 0 Then houkou1 = 360 + houkou1
+        If houkou2 < 0 Then houkou2 = 360 + houkou2
+        If houkou2 > houkou1 Then
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         Else
-            deg1 = deg2 - deg3
-            deg4 = deg3
-            deg5 = deg2
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         End If
         ' The interior angle is the smaller sweep. Example: bearings 350 and 10 differ by 340, so
-        ' deg1 becomes 20, starting at -10.
-        If deg1 > 180 Then
-            deg1 = 360 - deg1
-            deg4 = deg5 - 360
+        ' kakudo becomes 20, starting at -10.
+        If kakudo > 180 Then
+            kakudo = 360 - kakudo
+            kaishi = shuuryou - 360
         End If
 
         If kei = True Then
@@ -859,61 +859,61 @@ Module Zukei
                     ' Narrow angles get a larger arc and wide ones a smaller: at size 24, 61, 41
                     ' or 28 px. Case order puts exactly 30 in the first band and exactly 50 in the
                     ' second.
-                    Select Case Abs(deg1)
+                    Select Case Abs(kakudo)
 
                         Case Is <= 30 '30度以内
                             sen = CInt(sen * 4 / 3)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case 30 To 50 '30～50度
                             sen = sen - 5
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                     End Select
 
                 Case 1
-                    tate = System.Math.Round(Abs(deg1)).ToString
+                    tate = System.Math.Round(Abs(kakudo)).ToString
                     ' Rounding half to even makes 89.5 through 90.5 read "90" and get the square
                     ' mark.
                     If tate = "90" Then
                         sen = CInt(sen / 2)
-                        X11 = CInt(x2 + sen * Cos(deg4 / 180 * Math.PI))
-                        Y11 = CInt(y2 + sen * Sin(deg4 / 180 * Math.PI))
-                        ' 1.42 is about √2, so the corner on the bisector at deg4+45 closes a
+                        X11 = CInt(x2 + sen * Cos(kaishi / 180 * Math.PI))
+                        Y11 = CInt(y2 + sen * Sin(kaishi / 180 * Math.PI))
+                        ' 1.42 is about √2, so the corner on the bisector at kaishi+45 closes a
                         ' square of side sen between the two rays.
-                        kx1 = CInt(x2 + sen * 1.42 * Cos((deg4 + 45) / 180 * Math.PI))
-                        ky1 = CInt(y2 + sen * 1.42 * Sin((deg4 + 45) / 180 * Math.PI))
-                        kx2 = CInt(x2 + sen * Cos((deg4 + deg1) / 180 * Math.PI))
-                        ky2 = CInt(y2 + sen * Sin((deg4 + deg1) / 180 * Math.PI))
+                        kx1 = CInt(x2 + sen * 1.42 * Cos((kaishi + 45) / 180 * Math.PI))
+                        ky1 = CInt(y2 + sen * 1.42 * Sin((kaishi + 45) / 180 * Math.PI))
+                        kx2 = CInt(x2 + sen * Cos((kaishi + kakudo) / 180 * Math.PI))
+                        ky2 = CInt(y2 + sen * Sin((kaishi + kakudo) / 180 * Math.PI))
 
 
                         g22.DrawLine(pen, X11, Y11, kx1, ky1)
                         g22.DrawLine(pen, kx2, ky2, kx1, ky1)
                     Else
-                        Select Case Abs(deg1)
+                        Select Case Abs(kakudo)
                             Case Is <= 30 '30度以内
                                 sen = CInt(sen * 4 / 3)
-                                If Abs(deg1) < 20 Then
+                                If Abs(kakudo) < 20 Then
                                     haba = sen + 40
                                 Else
                                     haba = sen + 20 + (size - 18) * 2
                                 End If
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             Case 30 To 50 '30～50度
                                 sen = sen - 5
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                             Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                         End Select
                         ' The label sits on the bisector, haba from the vertex. Subtracting
                         ' kankakux and kankakuy moves DrawString's top-left corner back toward
                         ' that point.
-                        X11 = CInt(x2 + haba * Cos((deg4 + deg1 / 2) / 180 * Math.PI))
-                        Y11 = CInt(y2 + haba * Sin((deg4 + deg1 / 2) / 180 * Math.PI))
+                        X11 = CInt(x2 + haba * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
+                        Y11 = CInt(y2 + haba * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
                         g22.DrawString(tate + "°", fon, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
                     End If
 
@@ -922,61 +922,61 @@ Module Zukei
                     ' Only the exact text "90°" gets the square mark.
                     If tate = "90°" Then
                         sen = CInt(sen / 2)
-                        X11 = CInt(x2 + sen * Cos(deg4 / 180 * Math.PI))
-                        Y11 = CInt(y2 + sen * Sin(deg4 / 180 * Math.PI))
-                        kx1 = CInt(x2 + sen * 1.42 * Cos((deg4 + 45) / 180 * Math.PI))
-                        ky1 = CInt(y2 + sen * 1.42 * Sin((deg4 + 45) / 180 * Math.PI))
-                        kx2 = CInt(x2 + sen * Cos((deg4 + deg1) / 180 * Math.PI))
-                        ky2 = CInt(y2 + sen * Sin((deg4 + deg1) / 180 * Math.PI))
+                        X11 = CInt(x2 + sen * Cos(kaishi / 180 * Math.PI))
+                        Y11 = CInt(y2 + sen * Sin(kaishi / 180 * Math.PI))
+                        kx1 = CInt(x2 + sen * 1.42 * Cos((kaishi + 45) / 180 * Math.PI))
+                        ky1 = CInt(y2 + sen * 1.42 * Sin((kaishi + 45) / 180 * Math.PI))
+                        kx2 = CInt(x2 + sen * Cos((kaishi + kakudo) / 180 * Math.PI))
+                        ky2 = CInt(y2 + sen * Sin((kaishi + kakudo) / 180 * Math.PI))
                         g22.DrawLine(pen, X11, Y11, kx1, ky1)
                         g22.DrawLine(pen, kx2, ky2, kx1, ky1)
 
                     Else
-                        Select Case Abs(deg1)
+                        Select Case Abs(kakudo)
                             Case Is <= 30 '30度以内
                                 sen = CInt(sen * 4 / 3)
-                                If Abs(deg1) < 20 Then
+                                If Abs(kakudo) < 20 Then
                                     haba = sen + 40
                                 Else
                                     haba = sen + 20 + (size - 18) * 2
                                 End If
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             Case 30 To 50 '30～50度
                                 sen = sen - 5
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                             Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                         End Select
-                        X11 = CInt(x2 + haba * Cos((deg4 + deg1 / 2) / 180 * Math.PI))
-                        Y11 = CInt(y2 + haba * Sin((deg4 + deg1 / 2) / 180 * Math.PI))
+                        X11 = CInt(x2 + haba * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
+                        Y11 = CInt(y2 + haba * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
                         g22.DrawString(tate, fon, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
                     End If
                 Case 3
-                    Select Case Abs(deg1)
+                    Select Case Abs(kakudo)
                         Case Is <= 30 '30度以内
                             sen = CInt(sen * 4 / 3)
-                            If Abs(deg1) < 20 Then
+                            If Abs(kakudo) < 20 Then
                                 haba = sen + 40
                             Else
                                 haba = sen + 20
                             End If
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case 30 To 50 '30～50度
                             sen = sen - 5
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             haba = sen + 20
                         Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, deg4, deg1)
+                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             haba = sen + 20
                     End Select
                     tate = st
-                    X11 = CInt(x2 + (haba - 5) * Cos((deg4 + deg1 / 2) / 180 * Math.PI))
+                    X11 = CInt(x2 + (haba - 5) * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
 
-                    Y11 = CInt(y2 + (haba - 5) * Sin((deg4 + deg1 / 2) / 180 * Math.PI))
+                    Y11 = CInt(y2 + (haba - 5) * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
                     g22.DrawString(tate, fon2, Brushes.Black, X11 - 10, Y11 - 20)
 
             End Select
@@ -985,7 +985,7 @@ Module Zukei
         fon.Dispose()
         fon2.Dispose()
 
-        Return CInt(Round(Abs(deg1)))
+        Return CInt(Round(Abs(kakudo)))
 
     End Function
 
@@ -993,7 +993,7 @@ Module Zukei
     ''' Writes st 20 px from the vertex (x2,y2), on the side opposite the angle's bisector.
     ''' </summary>
     Public Function KakudegKigo22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal st As String) As Integer
-        Dim deg1, deg2, deg3, deg4, deg5 As Single
+        Dim kakudo, houkou1, houkou2, kaishi, shuuryou As Single
         Dim tate As String
         Dim kakukei As Integer
         Dim X11, Y11 As Integer
@@ -1001,78 +1001,78 @@ Module Zukei
         Dim fon As Font = New Font("Times New Roman", 24)
 
 
-        deg2 = CSng(Atan2((y1 - y2), (x1 - x2)) * 180 / PI)
-        deg3 = CSng(Atan2((y3 - y2), (x3 - x2)) * 180 / PI)
+        houkou1 = CSng(Atan2((y1 - y2), (x1 - x2)) * 180 / PI)
+        houkou2 = CSng(Atan2((y3 - y2), (x3 - x2)) * 180 / PI)
 
         ' Adding 360 to either bearing moves their mean by 180°, so bearings more than 180 apart
         ' still average to the interior bisector. Example: -170 and 170 become 190 and 170, mean
         ' 180.
-        If deg3 - deg2 > 180 Then
-            deg2 = 360 + deg2
-        ElseIf deg2 - deg3 > 180 Then
-            deg3 = 360 + deg3
+        If houkou2 - houkou1 > 180 Then
+            houkou1 = 360 + houkou1
+        ElseIf houkou1 - houkou2 > 180 Then
+            houkou2 = 360 + houkou2
         End If
-        If deg2 > deg3 Then
-            deg1 = deg2 - deg3
-            deg4 = deg3
-            deg5 = deg2
+        If houkou1 > houkou2 Then
+            kakudo = houkou1 - houkou2
+            kaishi = houkou2
+            shuuryou = houkou1
         Else
-            deg1 = deg3 - deg2
-            deg4 = deg2
-            deg5 = deg3
+            kakudo = houkou2 - houkou1
+            kaishi = houkou1
+            shuuryou = houkou2
         End If
 
-        X11 = CInt(x2 - 20 * Cos((deg4 + deg5) / 2 / 180 * Math.PI))
-        Y11 = CInt(y2 - 20 * Sin((deg4 + deg5) / 2 / 180 * Math.PI))
+        X11 = CInt(x2 - 20 * Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        Y11 = CInt(y2 - 20 * Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
         g22.DrawString(st, fon, Brushes.Black, X11 - 15, Y11 - 15)
         fon.Dispose()
 
-        Return CInt(Round(Abs(deg1)))
+        Return CInt(Round(Abs(kakudo)))
 
     End Function
 
     Public Function KakudegKigo2(ByVal g2 As Graphics, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, st As String) As Integer
         'x2 y2 x1 y1の線図
-        Dim kyori As Single
-        Dim frret As Single '回転角度
-        Dim fr_ As Single '回転角度
+        Dim kakudo As Single
+        Dim houkou1 As Single '回転角度
+        Dim houkou2 As Single '回転角度
         Dim txn As Integer
         Dim tyn As Integer
-        Dim frret2 As Single  '一番小さい角度
-        Dim frret3 As Single  '一番大きい角度
+        Dim kaishi As Single  '一番小さい角度
+        Dim shuuryou As Single  '一番大きい角度
         Dim mystr24 As New System.Drawing.Font("Times New Roman", 24)
 
         'ついか
         'x2を中心として後は俺がプラス
-        frret = CSng(Math.Atan2(y1 - y2, x1 - x2) * 180.0 / Math.PI)
-        fr_ = CSng(Math.Atan2(y3 - y2, x3 - x2) * 180.0 / Math.PI)
+        houkou1 = CSng(Math.Atan2(y1 - y2, x1 - x2) * 180.0 / Math.PI)
+        houkou2 = CSng(Math.Atan2(y3 - y2, x3 - x2) * 180.0 / Math.PI)
         ' Both directions come from Atan2 in -180..180. When they differ by more than 180, adding
-        ' 360 to frret moves their mean onto the interior bisector: -170 and 170 become 190 and
+        ' 360 to houkou1 moves their mean onto the interior bisector: -170 and 170 become 190 and
         ' 170, mean 180.
-        If fr_ - frret > 180 Then
-            frret = 360 + frret
-        ElseIf frret - fr_ > 180 Then
-            fr_ = 360 + fr_
+        If houkou2 - houkou1 > 180 Then
+            houkou1 = 360 + houkou1
+        ElseIf houkou1 - houkou2 > 180 Then
+            houkou2 = 360 + houkou2
         End If
 
-        If frret > fr_ Then    'frret3 > frret2 
-            frret3 = frret
-            frret2 = fr_
-            kyori = frret - fr_
+        If houkou1 > houkou2 Then    'shuuryou > kaishi 
+            shuuryou = houkou1
+            kaishi = houkou2
+            kakudo = houkou1 - houkou2
         Else
-            frret3 = fr_
-            frret2 = frret
-            kyori = fr_ - frret
+            shuuryou = houkou2
+            kaishi = houkou1
+            kakudo = houkou2 - houkou1
         End If
         '一番内角座標
         '60(20,-40)  
-        txn = CInt(x2 - 20 * Math.Cos((frret2 + frret3) / 2 / 180 * Math.PI))
-        tyn = CInt(y2 - 20 * Math.Sin((frret2 + frret3) / 2 / 180 * Math.PI))
+        txn = CInt(x2 - 20 * Math.Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        tyn = CInt(y2 - 20 * Math.Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
         ' DrawString places the text's top-left corner, so the 15 px shift moves the text back
         ' over the computed point.
         g2.DrawString(st, mystr24, Brushes.Black, txn - 15, tyn - 15)
         mystr24.Dispose()
 
-        Return CInt(Math.Round(Math.Abs(kyori)))
+        Return CInt(Math.Round(Math.Abs(kakudo)))
     End Function
 End Module
