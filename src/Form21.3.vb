@@ -47,7 +47,7 @@ Partial Public Class Form21
         Dim mystr_gothic As New System.Drawing.Font("MSゴシック", size)
         Dim mystr_Times As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
         Dim mystr_myofont As New System.Drawing.Font("ＭＳ 明朝", size)
-        Dim mysize As Font
+        Dim hyoujiFont As Font
         ' These locals hide the form's img2 and g2 fields. The Dispose calls below release only
         ' the 1x1 measuring bitmap, never the g2 canvas that SankakuW draws on.
         Dim img2 As Bitmap
@@ -102,23 +102,23 @@ jump1:
         '使う色で分けるか
         Select Case fs
             Case "MS"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
             Case "Rom"
-                mysize = mystr_Times
+                hyoujiFont = mystr_Times
             Case "real1"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
                 ' The label becomes the length divided by bai, rounded: sen 153 with bai 10 gives
                 ' "15cm" here and "15" for real2. bai must not be 0, because the division then
                 ' gives infinity or NaN and CInt throws.
                 hyou = CInt(sen / bai)
                 st = hyou.ToString & "cm"
             Case "real2"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
                 hyou = CInt(sen / bai)
                 st = hyou.ToString
 
             Case Else
-                mysize = mystr_myofont
+                hyoujiFont = mystr_myofont
         End Select
 
         xn = CInt((x1 + x2) / 2)
@@ -178,13 +178,13 @@ jump1:
         ' MeasureString needs a Graphics, and a 1x1 bitmap supplies one. The label is measured and
         ' rendered even when write is False.
         g2 = Graphics.FromImage(img2)
-        mojiw = CInt(g2.MeasureString(st, mysize).Width)
-        mojih = CInt(mysize.GetHeight(g2))
+        mojiw = CInt(g2.MeasureString(st, hyoujiFont).Width)
+        mojih = CInt(hyoujiFont.GetHeight(g2))
         img3 = New Bitmap(mojiw, mojih)
         g3 = Graphics.FromImage(img3)
         ' The white fill makes the label bitmap opaque, so it covers any lines beneath it.
         g3.FillRectangle(Brushes.White, 0, 0, img3.Width, img3.Height)
-        g3.DrawString(st, mysize, Brushes.Black, 0, 0)
+        g3.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         sx_4 = CSng(x4) '文字の真ん中
         sx_5 = CSng(y4)
         sx_6 = sx_4 + img3.Width * CSng(Math.Cos(frret / 180 * Math.PI))
@@ -209,12 +209,12 @@ jump1:
         If write Then
             pg.DrawImage(img3, fpArr)
         End If
-        mysize.Dispose()
+        hyoujiFont.Dispose()
         g2.Dispose()
         img2.Dispose()
         img3.Dispose()
         g3.Dispose()
-        mysize.Dispose()
+        hyoujiFont.Dispose()
         mystr_gothic.Dispose()
         mystr_Times.Dispose()
         mystr_myofont.Dispose()
@@ -256,7 +256,7 @@ jump1:
         Dim mystr_gothic As New System.Drawing.Font("MSゴシック", size)
         Dim mystr_Times As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
         Dim mystr_myofont As New System.Drawing.Font("ＭＳ 明朝", size)
-        Dim mysize As Font
+        Dim hyoujiFont As Font
         ' As in SenNum, these locals hide the fields, so the canvas g2 is not disposed here.
         Dim img2 As Bitmap
         Dim g2 As Graphics
@@ -300,20 +300,20 @@ jump1:
         '使う色で分けるか
         Select Case fs
             Case "MS"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
             Case "Rom"
-                mysize = mystr_Times
+                hyoujiFont = mystr_Times
             Case "real1"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
                 hyou = CInt(sen / bai)
                 st = hyou.ToString & "cm"
             Case "real2"
-                mysize = mystr_gothic
+                hyoujiFont = mystr_gothic
                 hyou = CInt(sen / bai)
                 st = hyou.ToString
 
             Case Else
-                mysize = mystr_myofont
+                hyoujiFont = mystr_myofont
         End Select
 
         xn = CInt((x1 + x2) / 2)
@@ -364,12 +364,12 @@ jump1:
 
         img2 = New Bitmap(1, 1)
         g2 = Graphics.FromImage(img2)
-        mojiw = CInt(g2.MeasureString(st, mysize).Width)
-        mojih = CInt(mysize.GetHeight(g2))
+        mojiw = CInt(g2.MeasureString(st, hyoujiFont).Width)
+        mojih = CInt(hyoujiFont.GetHeight(g2))
         img3 = New Bitmap(mojiw, mojih)
         g3 = Graphics.FromImage(img3)
         g3.FillRectangle(Brushes.White, 0, 0, img3.Width, img3.Height)
-        g3.DrawString(st, mysize, Brushes.Black, 0, 0)
+        g3.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         sx_4 = CSng(x4) '文字の真ん中
         sx_5 = CSng(y4)
         sx_6 = sx_4 + img3.Width * CSng(Math.Cos(frret / 180 * Math.PI))
@@ -388,12 +388,12 @@ jump1:
         If write Then
             g4.DrawImage(img3, fpArr)
         End If
-        mysize.Dispose()
+        hyoujiFont.Dispose()
         g2.Dispose()
         img2.Dispose()
         img3.Dispose()
         g3.Dispose()
-        mysize.Dispose()
+        hyoujiFont.Dispose()
         mystr_gothic.Dispose()
         mystr_Times.Dispose()
         mystr_myofont.Dispose()

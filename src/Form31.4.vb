@@ -30,7 +30,7 @@ Partial Public Class Form31
         Dim font2 As New Font("Times New Roman", size, FontStyle.Italic)
         Dim font3 As New Font("ＭＳ 明朝", size)
 
-        Dim Font As Font
+        Dim hyoujiFont As Font
         Dim img As Bitmap, g As Graphics
         Dim W As Integer, H As Integer
         Dim img3 As Bitmap
@@ -76,22 +76,22 @@ Partial Public Class Form31
         ryou = haba / 2
         Select Case fs
             Case "MS"
-                Font = font1
+                hyoujiFont = font1
             Case "Rom"
-                Font = font2
+                hyoujiFont = font2
             Case "real1"
-                Font = font1
+                hyoujiFont = font1
                 ' Assigning to Integer rounds, to even on .5: haba 205 with bai 20 gives 10.25,
                 ' shown as "10cm". A bai of 0 makes an infinite quotient that fails the
                 ' conversion. In these two modes st is replaced, so the text passed in is ignored.
                 LenNum = haba / bai
                 st = LenNum.ToString & "cm"
             Case "real2"
-                Font = font1
+                hyoujiFont = font1
                 LenNum = haba / bai
                 st = LenNum.ToString
             Case Else
-                Font = font3
+                hyoujiFont = font3
         End Select
 
         MinX = (x2 + x1) / 2
@@ -155,13 +155,13 @@ Partial Public Class Form31
         img = New Bitmap(CInt(1), CInt(1))
         g = System.Drawing.Graphics.FromImage(img)
         ' The 1×1 bitmap exists only to get a Graphics for measuring the text.
-        W = g.MeasureString(st, Font).Width
-        H = Font.GetHeight(g)
+        W = g.MeasureString(st, hyoujiFont).Width
+        H = hyoujiFont.GetHeight(g)
         img3 = New Bitmap(W, H)
         g3 = Graphics.FromImage(img3)
         ' The white background hides the arc dots under the label.
         g3.FillRectangle(Brushes.White, 0, 0, img3.Width, img3.Height)
-        g3.DrawString(st, Font, Brushes.Black, 0, 0)
+        g3.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         ttx = Px
         tty = Py
         ' DrawImage takes the image's top-left, top-right and bottom-left corners, so the label is
@@ -187,12 +187,12 @@ Partial Public Class Form31
             pg.DrawImage(img3, dst)
         End If
 
-        Font.Dispose()
+        hyoujiFont.Dispose()
         g.Dispose()
         img.Dispose()
         img3.Dispose()
         g3.Dispose()
-        Font.Dispose()
+        hyoujiFont.Dispose()
         font1.Dispose()
         font2.Dispose()
         font3.Dispose()
@@ -232,24 +232,24 @@ Partial Public Class Form31
 
         haba = Sqrt((x2 - x1) * (x2 - x1) + (y2 - y1) * (y2 - y1))
         ryou = haba / 2
-        Dim Font As Font
+        Dim hyoujiFont As Font
         Select Case fs
             Case "MS"
-                Font = font1
+                hyoujiFont = font1
             Case "Rom"
-                Font = font2
+                hyoujiFont = font2
             Case "real1"
-                Font = font1
+                hyoujiFont = font1
                 Dim LenNum As Integer
                 LenNum = haba / bai
                 st = LenNum.ToString & "cm"
             Case "real2"
-                Font = font1
+                hyoujiFont = font1
                 Dim LenNum As Integer
                 LenNum = haba / bai
                 st = LenNum.ToString
             Case Else
-                Font = font3
+                hyoujiFont = font3
         End Select
 
         MinX = (x2 + x1) / 2
@@ -302,8 +302,8 @@ Partial Public Class Form31
         Dim W As Integer, H As Integer
         img = New Bitmap(CInt(1), CInt(1))
         g = System.Drawing.Graphics.FromImage(img)
-        W = g.MeasureString(st, Font).Width
-        H = Font.GetHeight(g)
+        W = g.MeasureString(st, hyoujiFont).Width
+        H = hyoujiFont.GetHeight(g)
         Dim img3 As Bitmap
         Dim g3 As Graphics
         Dim ttx As Single, tty As Single
@@ -312,7 +312,7 @@ Partial Public Class Form31
         img3 = New Bitmap(W, H)
         g3 = Graphics.FromImage(img3)
         g3.FillRectangle(Brushes.White, 0, 0, img3.Width, img3.Height)
-        g3.DrawString(st, Font, Brushes.Black, 0, 0)
+        g3.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         ttx = Px
         tty = Py
         twx = ttx + img3.Width * CSng(Cos(jizyou / 180 * PI))
@@ -335,12 +335,12 @@ Partial Public Class Form31
             g4.DrawImage(img3, dst)
         End If
 
-        Font.Dispose()
+        hyoujiFont.Dispose()
         g.Dispose()
         img.Dispose()
         img3.Dispose()
         g3.Dispose()
-        Font.Dispose()
+        hyoujiFont.Dispose()
         font1.Dispose()
         font2.Dispose()
         font3.Dispose()

@@ -442,7 +442,7 @@ Module Zukei
 
 
 
-        Dim ff As Font
+        Dim hyoujiFont As Font
         ' "auto" orders the ends so x1 <= x2, keeping ang within -90 to 90 so the text is never
         ' upside down. The side of the mark follows (x3,y3), so a swap flips only the text.
         Select Case us
@@ -477,21 +477,21 @@ Module Zukei
 
         Select Case fs
             Case "MS"
-                ff = f
+                hyoujiFont = f
             Case "Rom"
-                ff = f2
+                hyoujiFont = f2
 
             ' st is replaced by the pixel length divided by bai.
             Case "real1"
-                ff = f
+                hyoujiFont = f
                 realnum = CInt(hensu / bai)
                 st = realnum.ToString + "cm"
             Case "real2"
-                ff = f
+                hyoujiFont = f
                 realnum = CInt(hensu / bai)
                 st = realnum.ToString
             Case Else
-                ff = f3
+                hyoujiFont = f3
         End Select
 
 
@@ -567,15 +567,15 @@ Module Zukei
         Dim bmp As Bitmap = New Bitmap(1, 1)
         Dim gr As Graphics = Graphics.FromImage(bmp)
         Dim w, h As Integer
-        w = CInt(gr.MeasureString(st, ff).Width)
-        h = CInt(ff.GetHeight(gr))
+        w = CInt(gr.MeasureString(st, hyoujiFont).Width)
+        h = CInt(hyoujiFont.GetHeight(gr))
 
         Dim bmp2 As Bitmap = New Bitmap(w, h)
         Dim gr2 As Graphics = Graphics.FromImage(bmp2)
         ' The white background hides the mark and lines under the label.
         gr2.FillRectangle(Brushes.White, 0, 0, bmp2.Width, bmp2.Height)
 
-        gr2.DrawString(st, ff, Brushes.Black, 0, 0)
+        gr2.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         Dim xxx, yyy, xbp, ybp, xbb, ybb As Single
         xxx = xbm
         yyy = ybm
@@ -603,12 +603,12 @@ Module Zukei
         If write = True Then
             g22.DrawImage(bmp2, destinationPoints)
         End If
-        ff.Dispose()
+        hyoujiFont.Dispose()
         gr.Dispose()
         bmp.Dispose()
         bmp2.Dispose()
         gr2.Dispose()
-        ff.Dispose()
+        hyoujiFont.Dispose()
         f.Dispose()
         f2.Dispose()
         f3.Dispose()
@@ -632,7 +632,7 @@ Module Zukei
         Dim fon As Font = New Font("MSゴシック", size)
         Dim fon2 As Font = New Font("Times New Roman", size, FontStyle.Italic)
         Dim fon3 As Font = New Font("ＭＳ 明朝", size)
-        Dim fon4 As Font
+        Dim hyoujiFont As Font
 
         Dim img, img2 As Bitmap
         Dim g, g3 As Graphics
@@ -676,21 +676,21 @@ Module Zukei
 
         Select Case fs
             Case "MS"
-                fon4 = fon
+                hyoujiFont = fon
             Case "Rom"
-                fon4 = fon2
+                hyoujiFont = fon2
             Case "real1"
-                fon4 = fon
+                hyoujiFont = fon
                 ' bai must not be 0, or CInt overflows on the infinite quotient. CInt rounds half
                 ' to even: 125 px at bai 50 gives 2.5, shown as "2cm".
                 ke = CInt(hankei / bai)
                 st = ke.ToString + "cm"
             Case "real2"
-                fon4 = fon
+                hyoujiFont = fon
                 ke = CInt(hankei / bai)
                 st = ke.ToString
             Case Else
-                fon4 = fon3
+                hyoujiFont = fon3
         End Select
 
         x = CInt((x1 + x2) / 2)
@@ -754,13 +754,13 @@ Module Zukei
         g = Graphics.FromImage(img)
         ' Measuring needs a Graphics before the label bitmap's size is known, so a 1x1 bitmap
         ' supplies one.
-        Width2 = CInt(g.MeasureString(st, fon4).Width)
-        Height2 = CInt(fon4.GetHeight(g))
+        Width2 = CInt(g.MeasureString(st, hyoujiFont).Width)
+        Height2 = CInt(hyoujiFont.GetHeight(g))
         img2 = New Bitmap(Width2, Height2)
         g3 = Graphics.FromImage(img2)
 
         g3.FillRectangle(Brushes.White, 0, 0, img2.Width, img2.Height)
-        g3.DrawString(st, fon4, Brushes.Black, 0, 0)
+        g3.DrawString(st, hyoujiFont, Brushes.Black, 0, 0)
         ' DrawImage with three points maps the bitmap's top-left, top-right and bottom-left
         ' corners. px2 runs along the segment and px3 perpendicular to it, which turns the label
         ' by deg1.
@@ -785,12 +785,12 @@ Module Zukei
         If write = True Then
             g2.DrawImage(img2, imgPos)
         End If
-        fon4.Dispose()
+        hyoujiFont.Dispose()
         g.Dispose()
         img.Dispose()
         img2.Dispose()
         g3.Dispose()
-        fon4.Dispose()
+        hyoujiFont.Dispose()
         fon.Dispose()
         fon2.Dispose()
         fon3.Dispose()
