@@ -201,12 +201,12 @@ Partial Public Class Form21
                 ElseIf sss = "1" Then
                     g3.DrawString(ssl, fnt, Brushes.Black, xx + a, yy)
                     a = a + ssl.Length * 15
-                    x = x + ssl.ToString.Length
+                    x = x + ssl.Length
                 Else
-                    If ssl.ToString.Length < sss.ToString.Length Then
+                    If ssl.Length < sss.Length Then
                         ' This centres the shorter numerator at half of a 14 px cell per missing
                         ' character. For example, numerator "3" over "12" gives dd = 7.
-                        dd = (sss.ToString.Length - ssl.ToString.Length) * 7
+                        dd = (sss.Length - ssl.Length) * 7
                         bunsiX = xx + a + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -246,7 +246,7 @@ Partial Public Class Form21
                             If bouOwari = 0 Then bouOwari = bunsiX + 5
                             g3.DrawLine(pen1b, bouHajime + dd, yy - 11, bouOwari + dd, yy - 11)
                         End If
-                        For ii = 0 To sss.ToString.Length - 1
+                        For ii = 0 To sss.Length - 1
                             If sss.Substring(ii, 1) >= "a" And sss.Substring(ii, 1) <= "z" Then
                                 g3.DrawString(sss.Substring(ii, 1), fntcc, Brushes.Black, xx + a + 5 + 15 * ii, 23 + yy - 12 - 5 + 2)
                             Else
@@ -283,13 +283,13 @@ Partial Public Class Form21
                         Next
                         ' The bar is drawn 13 px below yy, between the numerator at yy-12 and the
                         ' denominator at yy+11.
-                        kk = sss.ToString.Length * 13 + 5
+                        kk = sss.Length * 13 + 5
                         g3.DrawLine(pen1b, xx + a + 5, 25 + yy - 12, xx + a + kk + 13, 25 + yy - 12)
                         a = a + kk + 7 + 5
-                        x = x + sss.ToString.Length + 1
+                        x = x + sss.Length + 1
                     Else
                         ' Here dd shifts the shorter denominator instead of the numerator.
-                        dd = (ssl.ToString.Length - sss.ToString.Length) * 7
+                        dd = (ssl.Length - sss.Length) * 7
                         bunsiX = xx + a + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -342,7 +342,7 @@ Partial Public Class Form21
                                 g3.DrawLine(pen1b, bouHajime, yy - 11, bunsiOwari, yy - 11)
                             End If
                         End If
-                        For ii = 0 To sss.ToString.Length - 1
+                        For ii = 0 To sss.Length - 1
                             If sss.Substring(ii, 1) >= "a" And sss.Substring(ii, 1) <= "z" Then
                                 g3.DrawString(sss.Substring(ii, 1), fntcc, Brushes.Black, xx + a + 5 + dd + bunboZure + 15 * ii, 23 + yy - 12 - 5 + 2)
 
@@ -375,10 +375,10 @@ Partial Public Class Form21
                         Next
                         ' For example, numerator "12" over "5" gives kk = 33, a bar from xx+a+5 to
                         ' xx+a+40, and an advance of 40 px, or 46 with a root.
-                        kk = ssl.ToString.Length * 14 + 5
+                        kk = ssl.Length * 14 + 5
                         g3.DrawLine(pen1b, xx + a + 5, 25 + yy - 12, xx + a + kk + 7 + ruutoHaba, 25 + yy - 12)
                         a = a + kk + 7 + 5 + ruutoHaba - 5
-                        x = x + ssl.ToString.Length + 1
+                        x = x + ssl.Length + 1
                     End If
                 End If
             Else

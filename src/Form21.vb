@@ -242,11 +242,11 @@ Partial Public Class Form21
                 ElseIf s2 = "1" Then
                     g.DrawString(s1, fnt, Brushes.Black, xx + d, yy)
                     d = d + s1.Length * 15
-                    e = e + s1.ToString.Length
-                ElseIf s1.ToString.Length < s2.ToString.Length Then
+                    e = e + s1.Length
+                ElseIf s1.Length < s2.Length Then
                     ' Centres a short numerator over a longer denominator: numerator "3" over "12"
                     ' gives m = 7 px.
-                    m = (s2.ToString.Length - s1.ToString.Length) * 7           'ずれ幅
+                    m = (s2.Length - s1.Length) * 7           'ずれ幅
                     bunsiX = xx + d + 5                                               'ルート開始位置
                     ruutoHaba = 0
                     bouHajime = 0
@@ -320,14 +320,14 @@ Partial Public Class Form21
                     Next
                     ' Bar length and advance follow the denominator width. Two characters give j =
                     ' 31, and d grows by 43.
-                    j = s2.ToString.Length * 13 + 5                                                                      '下段文字列数
+                    j = s2.Length * 13 + 5                                                                      '下段文字列数
                     g.DrawLine(pen1b, xx + d + 5, 25 + yy - 12, xx + d + j + 13, 25 + yy - 12)          '下段文字に下線をつける
                     d = d + j + 7 + 5
-                    e = e + s2.ToString.Length + 1
+                    e = e + s2.Length + 1
                 Else
                     ' Here the denominator is shifted instead, and bunboZure adds 2 px more when the
                     ' numerator holds a root.
-                    m = (s1.ToString.Length - s2.ToString.Length) * 7           'ずれ幅
+                    m = (s1.Length - s2.Length) * 7           'ずれ幅
                     bunsiX = xx + d + 5                                               'ルート開始位置
                     ruutoHaba = 0
                     bouHajime = 0
@@ -397,10 +397,10 @@ Partial Public Class Form21
                     Next
                     ' The numerator width is used the same way. Three characters give j = 47, and
                     ' d grows by 54 plus ruutoHaba, where ruutoHaba is 6 when a root is present.
-                    j = s1.ToString.Length * 14 + 5                                                                      '上段文字列数
+                    j = s1.Length * 14 + 5                                                                      '上段文字列数
                     g.DrawLine(pen1b, xx + d + 5, 25 + yy - 12, xx + d + j + 7 + ruutoHaba, 25 + yy - 12)          '下段文字に下線をつける
                     d = d + j + 7 + 5 + ruutoHaba - 5
-                    e = e + s1.ToString.Length + 1
+                    e = e + s1.Length + 1
                 End If
             Else
                 g.DrawString(Strings.Left(st, 1), fnt, Brushes.Black, xx + d, yy)

@@ -263,14 +263,14 @@ Partial Public Class Form31
                                                                                         If t = "1" Then
                                                                                             g.DrawString(s, fnt, Brushes.Black, xx + x, yy)
                                                                                             x += s.Length * 15
-                                                                                            zz += s.ToString.Length
+                                                                                            zz += s.Length
                                                                                         Else
 
 
                                                                                             '分子と分母で長いほうに合わせる
-                                                                                            If s.ToString.Length < t.ToString.Length Then
+                                                                                            If s.Length < t.Length Then
                                                                                                 '分母の方が長い
-                                                                                                j = (t.ToString.Length - s.ToString.Length) * 7 '空白の長さ
+                                                                                                j = (t.Length - s.Length) * 7 '空白の長さ
                                                                                                 ' j centres the shorter numerator over the
                                                                                                 ' denominator, at half of 14 pixels per missing
                                                                                                 ' character. For example, numerator "3" over
@@ -369,13 +369,13 @@ Partial Public Class Form31
                                                                                                 ' h at 13 per denominator character plus 5. For a
                                                                                                 ' two-character denominator h = 31, so the bar is 39
                                                                                                 ' pixels long and x moves on by 43.
-                                                                                                h = t.ToString.Length * 13 + 5
+                                                                                                h = t.Length * 13 + 5
                                                                                                 g.DrawLine(pen1b, xx + x + 5, 25 + yy - 12, xx + x + h + 13, 25 + yy - 12)
                                                                                                 x += h + 7 + 5      ''・・・3/2該当
-                                                                                                zz += t.ToString.Length + 1
+                                                                                                zz += t.Length + 1
                                                                                             Else
                                                                                                 '分子の方が長い
-                                                                                                j = (s.ToString.Length - t.ToString.Length) * 7
+                                                                                                j = (s.Length - t.Length) * 7
                                                                                                 bunsiX = xx + x + 5
                                                                                                 ruutoHaba = 0
                                                                                                 a = 0
@@ -467,10 +467,10 @@ Partial Public Class Form31
                                                                                                 ' and no root, h = 33, the bar ends 40 pixels past
                                                                                                 ' x, and x advances 40. zz counts the longer part
                                                                                                 ' plus one.
-                                                                                                h = s.ToString.Length * 14 + 5
+                                                                                                h = s.Length * 14 + 5
                                                                                                 g.DrawLine(pen1b, xx + x + 5, 25 + yy - 12, xx + x + h + 7 + ruutoHaba, 25 + yy - 12)
                                                                                                 x += h + 7 + 5 + ruutoHaba - 5          ''・・・3/2該当
-                                                                                                zz += s.ToString.Length + 1
+                                                                                                zz += s.Length + 1
                                                                                             End If
 
 

@@ -208,13 +208,13 @@ Partial Public Class Form31
                     ElseIf wa = "1" Then
                         g3.DrawString(mo, fnt, Brushes.Black, xx + sum, yy)
                         sum = sum + mo.Length * 15
-                        nn = nn + mo.ToString.Length
+                        nn = nn + mo.Length
                     Else
-                        If mo.ToString.Length < wa.ToString.Length Then
+                        If mo.Length < wa.Length Then
                             ' Each character is about 14 px wide, so 7 px per extra character
                             ' centres the shorter line. For example, mo "3" and wa "12x" give itti
                             ' = 14.
-                            itti = (wa.ToString.Length - mo.ToString.Length) * 7
+                            itti = (wa.Length - mo.Length) * 7
                             bunsiX = xx + sum + 5
                             ruutoHaba = 0
                             bouHajime = 0
@@ -289,13 +289,13 @@ Partial Public Class Form31
                             Next
                             ' The bar follows the longer line, here the denominator at 13 px per
                             ' character plus 5 px.
-                            sum1 = wa.ToString.Length * 13 + 5
+                            sum1 = wa.Length * 13 + 5
                             g3.DrawLine(pen1b, xx + sum + 5, 25 + yy - 12, xx + sum + sum1 + 13, 25 + yy - 12)
                             sum = sum + sum1 + 7 + 5
                             ' The +1 counts the bar's extra spacing toward the wrap limit.
-                            nn = nn + wa.ToString.Length + 1
+                            nn = nn + wa.Length + 1
                         Else
-                            itti = (mo.ToString.Length - wa.ToString.Length) * 7
+                            itti = (mo.Length - wa.Length) * 7
                             bunsiX = xx + sum + 5
 
                             ruutoHaba = 0 'wの計算
@@ -368,11 +368,11 @@ Partial Public Class Form31
                                     End If
                                 End If
                             Next
-                            sum1 = mo.ToString.Length * 14 + 5
+                            sum1 = mo.Length * 14 + 5
                             ' ruutoHaba adds 6 px to the bar when the numerator has a root.
                             g3.DrawLine(pen1b, xx + sum + 5, 25 + yy - 12, xx + sum + sum1 + 7 + ruutoHaba, 25 + yy - 12)
                             sum = sum + sum1 + 7 + 5 + ruutoHaba - 5
-                            nn = nn + mo.ToString.Length + 1
+                            nn = nn + mo.Length + 1
                         End If
                     End If
                 Else

@@ -204,13 +204,13 @@ Partial Public Class Form41
                 ElseIf s2 = "1" Then
                     g3.DrawString(s1, fnt, Brushes.Black, xx + WW, yy)
                     WW = WW + s1.Length * 15
-                    cc = cc + s1.ToString.Length
+                    cc = cc + s1.Length
                 Else
                     '<分子のオフセットをする>
-                    If s1.ToString.Length < s2.ToString.Length Then
+                    If s1.Length < s2.Length Then
 
                         '- 中の文字の印字 -
-                        yc = (s2.ToString.Length - s1.ToString.Length) * 7
+                        yc = (s2.Length - s1.Length) * 7
                         bunsiX = xx + WW + 5
                         ruutoHaba = 0
                         bouOwari = 0
@@ -277,16 +277,16 @@ Partial Public Class Form41
                             End If
                         Next
                         '1段目の横線を書く
-                        fw = s2.ToString.Length * 13 + 5
+                        fw = s2.Length * 13 + 5
                         ' Bar width comes from the denominator. For 4 characters, fw = 57, the bar
                         ' runs from WW + 5 to WW + 70, and the pen advances 69 px.
                         g3.DrawLine(pen1b, xx + WW + 5, 25 + yy - 12, xx + WW + fw + 13, 25 + yy - 12)
                         WW = WW + fw + 7 + 5
                         ' The fraction counts its longer part plus one unit toward the wrap limit.
-                        cc = cc + s2.ToString.Length + 1
+                        cc = cc + s2.Length + 1
                     Else
                         '<分母のオフセットをする>
-                        yc = (s1.ToString.Length - s2.ToString.Length) * 7
+                        yc = (s1.Length - s2.Length) * 7
                         bunsiX = xx + WW + 5
                         ruutoHaba = 0
                         bouOwari = 0
@@ -349,10 +349,10 @@ Partial Public Class Form41
                             End If
                         Next
                         '1段目の横線を書く
-                        fw = s1.ToString.Length * 14 + 5
+                        fw = s1.Length * 14 + 5
                         g3.DrawLine(pen1b, xx + WW + 5, 25 + yy - 12, xx + WW + fw + 7 + ruutoHaba, 25 + yy - 12)
                         WW = WW + fw + 7 + 5 + ruutoHaba - 5
-                        cc = cc + s1.ToString.Length + 1
+                        cc = cc + s1.Length + 1
                     End If
                 End If
             Else

@@ -248,13 +248,13 @@ Partial Public Class Form41
                 ElseIf t = "1" Then
                     g.DrawString(s, fnt, Brushes.Black, xx + hasu2, yy)
                     hasu2 = hasu2 + s.Length * 15
-                    ks = ks + s.ToString.Length
+                    ks = ks + s.Length
                 Else
                     ' With the longer denominator, the numerator is shifted right by 7 px per
                     ' character of difference to centre it. For example, s = "2" and t = "ab"
                     ' gives gosa = 7. The bar is 13 px per denominator character plus 18.
-                    If s.ToString.Length < t.ToString.Length Then
-                        gosa = (t.ToString.Length - s.ToString.Length) * 7
+                    If s.Length < t.Length Then
+                        gosa = (t.Length - s.Length) * 7
                         bunsiX = xx + hasu2 + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -330,16 +330,16 @@ Partial Public Class Form41
                                 End If
                             End If
                         Next
-                        h = t.ToString.Length * 13 + 5
+                        h = t.Length * 13 + 5
                         g.DrawLine(pen1b, xx + hasu2 + 5, 25 + yy - 12, xx + hasu2 + h + 13, 25 + yy - 12)
 
                         hasu2 = hasu2 + h + 7 + 5
-                        ks = ks + t.ToString.Length + 1
+                        ks = ks + t.Length + 1
 
                     Else
                         ' With the longer numerator, gosa shifts the denominator instead.
                         ' bunboZure adds 2 px more when the numerator holds a root.
-                        gosa = (s.ToString.Length - t.ToString.Length) * 7
+                        gosa = (s.Length - t.Length) * 7
                         bunsiX = xx + hasu2 + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -410,11 +410,11 @@ Partial Public Class Form41
                                 End If
                             End If
                         Next
-                        h = s.ToString.Length * 14 + 5
+                        h = s.Length * 14 + 5
                         ' ruutoHaba widens the bar by 6 px when the numerator contains a root.
                         g.DrawLine(pen1b, xx + hasu2 + 5, 25 + yy - 12, xx + hasu2 + h + 7 + ruutoHaba, 25 + yy - 12)
                         hasu2 = hasu2 + h + 7 + 5 + ruutoHaba - 5
-                        ks = ks + s.ToString.Length + 1
+                        ks = ks + s.Length + 1
                     End If
                 End If
             Else

@@ -202,12 +202,12 @@ Partial Public Class Form51
                 ElseIf mozi2 = "1" Then
                     g3.DrawString(mozi1, fnt, Brushes.Black, xx + aa, yy)
                     aa = aa + mozi1.Length * 15
-                    lenge = lenge + mozi1.ToString.Length
-                ElseIf mozi1.ToString.Length < mozi2.ToString.Length Then
+                    lenge = lenge + mozi1.Length
+                ElseIf mozi1.Length < mozi2.Length Then
                     ' sp centres the shorter part under or over the longer one by half a 14 px
                     ' character per extra character. For example, a 1-character numerator over a
                     ' 3-character denominator gives sp = 14.
-                    sp = (mozi2.ToString.Length - mozi1.ToString.Length) * 7
+                    sp = (mozi2.Length - mozi1.Length) * 7
                     bunsiX = xx + aa + 5
                     Dim ruutoHaba As Integer = 0
                     Dim bouHajime As Integer = 0
@@ -273,13 +273,13 @@ Partial Public Class Form51
                         End If
                     Next j
 
-                    bb = mozi2.ToString.Length * 13 + 5
+                    bb = mozi2.Length * 13 + 5
                     g3.DrawLine(pen1b, xx + aa + 5, 25 + yy - 12, xx + aa + bb + 13, 25 + yy - 12)
                     aa = aa + bb + 7 + 5
-                    lenge = lenge + mozi2.ToString.Length + 1
+                    lenge = lenge + mozi2.Length + 1
 
                 Else
-                    sp = (mozi1.ToString.Length - mozi2.ToString.Length) * 7
+                    sp = (mozi1.Length - mozi2.Length) * 7
                     bunsiX = xx + aa + 5
                     Dim ruutoHaba As Integer = 0
                     Dim bouHajime As Integer = 0
@@ -353,10 +353,10 @@ Partial Public Class Form51
 
                     ' Here the bar length follows the numerator at 14 px per character, and a
                     ' fraction counts one unit more than its longer part.
-                    bb = mozi1.ToString.Length * 14 + 5
+                    bb = mozi1.Length * 14 + 5
                     g3.DrawLine(pen1b, xx + aa + 5, 25 + yy - 12, xx + aa + bb + 7 + ruutoHaba, 25 + yy - 12)
                     aa = aa + bb + 7 + 5 + ruutoHaba - 5
-                    lenge = lenge + mozi1.ToString.Length + 1
+                    lenge = lenge + mozi1.Length + 1
                 End If
 
             Else

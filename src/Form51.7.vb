@@ -59,8 +59,8 @@ Partial Public Class Form51
         ' downward, so increasing angles run clockwise on screen and B, A, E rise over the top of
         ' the circle.
         For i = 1 To 5
-            tx(i) = x + r * Math.Cos(kakudo(i) / 180 * 3.141592653589793)
-            ty(i) = y + r * Math.Sin(kakudo(i) / 180 * 3.141592653589793)
+            tx(i) = x + r * Math.Cos(kakudo(i) / 180 * Math.PI)
+            ty(i) = y + r * Math.Sin(kakudo(i) / 180 * Math.PI)
         Next
         ' The chord pairs passed are CA/BE, CA/BD, CE/BD, CE/AD and DA/BE. They give points 6–10,
         ' which are labelled F–J and must match the pairs named in the problem text. kt(1) and
@@ -275,8 +275,8 @@ Partial Public Class Form51
         kakudo(4) = kakudo(3) + kakudo(4)
 
         For i = 1 To 5
-            tx(i) = x + r * Math.Cos(kakudo(i) / 180 * 3.141592653589793)
-            ty(i) = y + r * Math.Sin(kakudo(i) / 180 * 3.141592653589793)
+            tx(i) = x + r * Math.Cos(kakudo(i) / 180 * Math.PI)
+            ty(i) = y + r * Math.Sin(kakudo(i) / 180 * Math.PI)
         Next
         kt = Kouten(tx(1), ty(1), tx(3), ty(3), tx(2), ty(2), tx(4), ty(4))
         tx(6) = kt(1)

@@ -314,12 +314,12 @@ Partial Public Class Form51
                 ElseIf t = "1" Then
                     g.DrawString(s, fnt, Brushes.Black, xx + sp, yy)
                     sp = sp + s.Length * 15
-                    su2 += s.ToString.Length
+                    su2 += s.Length
                 Else
-                    If s.ToString.Length < t.ToString.Length Then
+                    If s.Length < t.Length Then
                         ' Centres the shorter part at about 7 px per character of length
                         ' difference, half a 14 px character. Numerator "3" over "12" gives k = 7.
-                        k = (t.ToString.Length - s.ToString.Length) * 7
+                        k = (t.Length - s.Length) * 7
                         bunsiX = xx + sp + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -387,12 +387,12 @@ Partial Public Class Form51
                         Next
                         ' With t = "123", l = 44, the bar runs from sp + 5 to sp + 57, and sp
                         ' advances 56.
-                        l = t.ToString.Length * 13 + 5
+                        l = t.Length * 13 + 5
                         g.DrawLine(pen1b, xx + sp + 5, 25 + yy - 12, xx + sp + l + 13, 25 + yy - 12)
                         sp = sp + l + 7 + 5
-                        su2 += t.ToString.Length + 1
+                        su2 += t.Length + 1
                     Else
-                        k = (s.ToString.Length - t.ToString.Length) * 7
+                        k = (s.Length - t.Length) * 7
                         bunsiX = xx + sp + 5
                         ruutoHaba = 0
                         bouHajime = 0
@@ -474,10 +474,10 @@ Partial Public Class Form51
                         Next
                         ' With s = "12" and no root, l = 33, the bar ends at sp + 40, and sp
                         ' advances 40. A root (ruutoHaba = 6) lengthens both by 6.
-                        l = s.ToString.Length * 14 + 5
+                        l = s.Length * 14 + 5
                         g.DrawLine(pen1b, xx + sp + 5, 25 + yy - 12, xx + sp + l + 7 + ruutoHaba, 25 + yy - 12)
                         sp = sp + l + 7 + 5 + ruutoHaba - 5
-                        su2 += s.ToString.Length + 1
+                        su2 += s.Length + 1
                     End If
                 End If
             Else
