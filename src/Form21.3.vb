@@ -44,9 +44,9 @@ Partial Public Class Form21
         Dim pp As Integer
         Dim sunbai As Integer
         '文字の大きさ
-        Dim mystr_gothic As New System.Drawing.Font("MSゴシック", size)
-        Dim mystr_Times As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
-        Dim mystr_myofont As New System.Drawing.Font("ＭＳ 明朝", size)
+        Dim gothicFont As New System.Drawing.Font("MSゴシック", size)
+        Dim timesFont As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As New System.Drawing.Font("ＭＳ 明朝", size)
         Dim hyoujiFont As Font
         ' These locals hide the form's img2 and g2 fields. The Dispose calls below release only
         ' the 1x1 measuring bitmap, never the g2 canvas that SankakuW draws on.
@@ -102,23 +102,23 @@ jump1:
         '使う色で分けるか
         Select Case fs
             Case "MS"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = mystr_Times
+                hyoujiFont = timesFont
             Case "real1"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
                 ' The label becomes the length divided by bai, rounded: sen 153 with bai 10 gives
                 ' "15cm" here and "15" for real2. bai must not be 0, because the division then
                 ' gives infinity or NaN and CInt throws.
                 hyou = CInt(sen / bai)
                 st = hyou.ToString & "cm"
             Case "real2"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
                 hyou = CInt(sen / bai)
                 st = hyou.ToString
 
             Case Else
-                hyoujiFont = mystr_myofont
+                hyoujiFont = minchoFont
         End Select
 
         xn = CInt((x1 + x2) / 2)
@@ -215,9 +215,9 @@ jump1:
         img3.Dispose()
         g3.Dispose()
         hyoujiFont.Dispose()
-        mystr_gothic.Dispose()
-        mystr_Times.Dispose()
-        mystr_myofont.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
 
         Return sen '線分の長さを返す
     End Function
@@ -253,9 +253,9 @@ jump1:
         Dim pp As Integer
         Dim sunbai As Integer
         '文字の大きさ
-        Dim mystr_gothic As New System.Drawing.Font("MSゴシック", size)
-        Dim mystr_Times As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
-        Dim mystr_myofont As New System.Drawing.Font("ＭＳ 明朝", size)
+        Dim gothicFont As New System.Drawing.Font("MSゴシック", size)
+        Dim timesFont As New System.Drawing.Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As New System.Drawing.Font("ＭＳ 明朝", size)
         Dim hyoujiFont As Font
         ' As in SenNum, these locals hide the fields, so the canvas g2 is not disposed here.
         Dim img2 As Bitmap
@@ -300,20 +300,20 @@ jump1:
         '使う色で分けるか
         Select Case fs
             Case "MS"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = mystr_Times
+                hyoujiFont = timesFont
             Case "real1"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
                 hyou = CInt(sen / bai)
                 st = hyou.ToString & "cm"
             Case "real2"
-                hyoujiFont = mystr_gothic
+                hyoujiFont = gothicFont
                 hyou = CInt(sen / bai)
                 st = hyou.ToString
 
             Case Else
-                hyoujiFont = mystr_myofont
+                hyoujiFont = minchoFont
         End Select
 
         xn = CInt((x1 + x2) / 2)
@@ -394,9 +394,9 @@ jump1:
         img3.Dispose()
         g3.Dispose()
         hyoujiFont.Dispose()
-        mystr_gothic.Dispose()
-        mystr_Times.Dispose()
-        mystr_myofont.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
 
         Return sen '線分の長さを返す
     End Function

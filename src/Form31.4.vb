@@ -26,9 +26,9 @@ Partial Public Class Form31
         Dim ux As Single, uy As Single
         Dim tx As Single, ty As Single
 
-        Dim font1 As New Font("MSゴシック", size)
-        Dim font2 As New Font("Times New Roman", size, FontStyle.Italic)
-        Dim font3 As New Font("ＭＳ 明朝", size)
+        Dim gothicFont As New Font("MSゴシック", size)
+        Dim timesFont As New Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As New Font("ＭＳ 明朝", size)
 
         Dim hyoujiFont As Font
         Dim img As Bitmap, g As Graphics
@@ -76,22 +76,22 @@ Partial Public Class Form31
         ryou = haba / 2
         Select Case fs
             Case "MS"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = font2
+                hyoujiFont = timesFont
             Case "real1"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
                 ' Assigning to Integer rounds, to even on .5: haba 205 with bai 20 gives 10.25,
                 ' shown as "10cm". A bai of 0 makes an infinite quotient that fails the
                 ' conversion. In these two modes st is replaced, so the text passed in is ignored.
                 LenNum = haba / bai
                 st = LenNum.ToString & "cm"
             Case "real2"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
                 LenNum = haba / bai
                 st = LenNum.ToString
             Case Else
-                hyoujiFont = font3
+                hyoujiFont = minchoFont
         End Select
 
         MinX = (x2 + x1) / 2
@@ -193,9 +193,9 @@ Partial Public Class Form31
         img3.Dispose()
         g3.Dispose()
         hyoujiFont.Dispose()
-        font1.Dispose()
-        font2.Dispose()
-        font3.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
         Return haba
     End Function
     ''' <summary>
@@ -215,9 +215,9 @@ Partial Public Class Form31
         Dim ux As Single, uy As Single
         Dim tx As Single, ty As Single
 
-        Dim font1 As New Font("MSゴシック", size)
-        Dim font2 As New Font("Times New Roman", size, FontStyle.Italic)
-        Dim font3 As New Font("ＭＳ 明朝", size)
+        Dim gothicFont As New Font("MSゴシック", size)
+        Dim timesFont As New Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As New Font("ＭＳ 明朝", size)
 
         If us = False Then '大きい方始点移動
             tempx = x1
@@ -235,21 +235,21 @@ Partial Public Class Form31
         Dim hyoujiFont As Font
         Select Case fs
             Case "MS"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = font2
+                hyoujiFont = timesFont
             Case "real1"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
                 Dim LenNum As Integer
                 LenNum = haba / bai
                 st = LenNum.ToString & "cm"
             Case "real2"
-                hyoujiFont = font1
+                hyoujiFont = gothicFont
                 Dim LenNum As Integer
                 LenNum = haba / bai
                 st = LenNum.ToString
             Case Else
-                hyoujiFont = font3
+                hyoujiFont = minchoFont
         End Select
 
         MinX = (x2 + x1) / 2
@@ -341,9 +341,9 @@ Partial Public Class Form31
         img3.Dispose()
         g3.Dispose()
         hyoujiFont.Dispose()
-        font1.Dispose()
-        font2.Dispose()
-        font3.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
         Return haba
     End Function
     ''' <summary>

@@ -436,9 +436,9 @@ Module Zukei
         Dim qq, pp, hensu, realnum As Integer
 
 
-        Dim f As Font = New Font("MSゴシック", size)
-        Dim f2 As Font = New Font("Times New Roman", size, FontStyle.Italic)
-        Dim f3 As Font = New Font("ＭＳ 明朝", size)
+        Dim gothicFont As Font = New Font("MSゴシック", size)
+        Dim timesFont As Font = New Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As Font = New Font("ＭＳ 明朝", size)
 
 
 
@@ -477,21 +477,21 @@ Module Zukei
 
         Select Case fs
             Case "MS"
-                hyoujiFont = f
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = f2
+                hyoujiFont = timesFont
 
             ' st is replaced by the pixel length divided by bai.
             Case "real1"
-                hyoujiFont = f
+                hyoujiFont = gothicFont
                 realnum = CInt(hensu / bai)
                 st = realnum.ToString + "cm"
             Case "real2"
-                hyoujiFont = f
+                hyoujiFont = gothicFont
                 realnum = CInt(hensu / bai)
                 st = realnum.ToString
             Case Else
-                hyoujiFont = f3
+                hyoujiFont = minchoFont
         End Select
 
 
@@ -609,9 +609,9 @@ Module Zukei
         bmp2.Dispose()
         gr2.Dispose()
         hyoujiFont.Dispose()
-        f.Dispose()
-        f2.Dispose()
-        f3.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
         Return hensu
 
     End Function
@@ -629,9 +629,9 @@ Module Zukei
         Dim tenkanri, tenkanri2 As Single
         Dim wx1, wy1, wx2, wy2, wx3, wy3 As Single
 
-        Dim fon As Font = New Font("MSゴシック", size)
-        Dim fon2 As Font = New Font("Times New Roman", size, FontStyle.Italic)
-        Dim fon3 As Font = New Font("ＭＳ 明朝", size)
+        Dim gothicFont As Font = New Font("MSゴシック", size)
+        Dim timesFont As Font = New Font("Times New Roman", size, FontStyle.Italic)
+        Dim minchoFont As Font = New Font("ＭＳ 明朝", size)
         Dim hyoujiFont As Font
 
         Dim img, img2 As Bitmap
@@ -676,21 +676,21 @@ Module Zukei
 
         Select Case fs
             Case "MS"
-                hyoujiFont = fon
+                hyoujiFont = gothicFont
             Case "Rom"
-                hyoujiFont = fon2
+                hyoujiFont = timesFont
             Case "real1"
-                hyoujiFont = fon
+                hyoujiFont = gothicFont
                 ' bai must not be 0, or CInt overflows on the infinite quotient. CInt rounds half
                 ' to even: 125 px at bai 50 gives 2.5, shown as "2cm".
                 ke = CInt(hankei / bai)
                 st = ke.ToString + "cm"
             Case "real2"
-                hyoujiFont = fon
+                hyoujiFont = gothicFont
                 ke = CInt(hankei / bai)
                 st = ke.ToString
             Case Else
-                hyoujiFont = fon3
+                hyoujiFont = minchoFont
         End Select
 
         x = CInt((x1 + x2) / 2)
@@ -791,9 +791,9 @@ Module Zukei
         img2.Dispose()
         g3.Dispose()
         hyoujiFont.Dispose()
-        fon.Dispose()
-        fon2.Dispose()
-        fon3.Dispose()
+        gothicFont.Dispose()
+        timesFont.Dispose()
+        minchoFont.Dispose()
 
         Return hankei
     End Function
