@@ -429,9 +429,9 @@ Partial Public Class Form21
     Function Kakudeg(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer,
                      hyouji As Integer, st As String, kei As Boolean) As Integer
         '64行目まで内角を求める。65行目から角度線分記述
-        Dim pen2b As New Pen(Color.Black, 2)
-        Dim fnt2 As New Font("ＭＳ Ｐゴシック", 18)
-        Dim fnt As New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As New Pen(Color.Black, 2)
+        Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
+        Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
 
         Dim houkou1, houkou2, kyori, shitenddy, kaishi, shuuryou, kakudo As Single
         Dim sx, sy, ax, ay, c2 As Integer
@@ -479,13 +479,13 @@ Partial Public Class Form21
                     Select Case Math.Abs(kakudo)
                         Case <= 30
                             bai = bai * 4 / 3
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case 30 To 50
                             bai = bai - 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case >= 50
                             bai = bai * 3 / 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                     End Select
                 Case 1 '大きさを記述（文字列を90のときは斜辺とする）
                     st = Math.Round(Math.Abs(kakudo)).ToString 'Math　Math.Abs(int)の整数を表示するとき
@@ -501,8 +501,8 @@ Partial Public Class Form21
                         by = y2 + bai * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
                         ex = x2 + bai * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         ey = y2 + bai * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
-                        g.DrawLine(pen2b, ax, ay, bx, by)
-                        g.DrawLine(pen2b, ex, ey, bx, by)
+                        g.DrawLine(arcPen, ax, ay, bx, by)
+                        g.DrawLine(arcPen, ex, ey, bx, by)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case <= 30
@@ -514,19 +514,19 @@ Partial Public Class Form21
                                 Else
                                     c2 = bai + 20
                                 End If
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             Case 30 To 50
                                 bai = bai - 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                             Case >= 50
                                 bai = bai * 3 / 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                         End Select
                         ax = x2 + c2 * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
                         ay = y2 + c2 * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
-                        g.DrawString(st & "°", fnt2, Brushes.Black, ax - 15, ay - 9)
+                        g.DrawString(st & "°", labelFont, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 2 '大きさを記述（与えられた文字列のまま書く）
                     Dim c0, bx, by, ex, ey As Integer
@@ -540,8 +540,8 @@ Partial Public Class Form21
                         by = y2 + bai * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
                         ex = x2 + bai * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         ey = y2 + bai * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
-                        g.DrawLine(pen2b, ax, ay, bx, by)
-                        g.DrawLine(pen2b, ex, ey, bx, by)
+                        g.DrawLine(arcPen, ax, ay, bx, by)
+                        g.DrawLine(arcPen, ex, ey, bx, by)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case <= 30
@@ -551,19 +551,19 @@ Partial Public Class Form21
                                 Else
                                     c2 = bai + 20
                                 End If
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             Case 30 To 50
                                 bai = bai - 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                             Case >= 50
                                 bai = bai * 3 / 5
-                                g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                                 c2 = bai + 20
                         End Select
                         ax = x2 + c2 * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
                         ay = y2 + c2 * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
-                        g.DrawString(st, fnt2, Brushes.Black, ax - 15, ay - 9)
+                        g.DrawString(st, labelFont, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 3 '記号向け（小さい弧を描く）
                     Select Case Math.Abs(kakudo)
@@ -574,27 +574,27 @@ Partial Public Class Form21
                             Else
                                 c2 = bai + 20
                             End If
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                         Case 30 To 50
                             bai = bai - 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             c2 = bai + 20
                         Case >= 50
                             bai = bai * 3 / 5
-                            g.DrawArc(pen2b, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - bai, y2 - bai, bai * 2, bai * 2, kaishi, kakudo)
                             c2 = bai + 20
                     End Select
                     ' The symbol sits 5 pixels closer to the vertex than the labels in the other
                     ' modes. It is offset up and to the left so the text sits around that point.
                     ax = x2 + (c2 - 5) * Math.Cos(((kaishi + kakudo / 2) / 180 * Math.PI))
                     ay = y2 + (c2 - 5) * Math.Sin(((kaishi + kakudo / 2) / 180 * Math.PI))
-                    g.DrawString(st, fnt, Brushes.Black, ax - 10, ay - 20)
+                    g.DrawString(st, italicFont, Brushes.Black, ax - 10, ay - 20)
             End Select
         End If
 
-        pen2b.Dispose()
-        fnt2.Dispose()
-        fnt.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
+        italicFont.Dispose()
         ' The angle is rounded to a whole degree from 0 to 180. Math.Round rounds halves to even,
         ' so 90.5 becomes 90.
         Return Math.Round(Math.Abs(kakudo))

@@ -508,7 +508,7 @@ Partial Public Class Form31
         'x1,y1...点,x2,y2...中心,x3.y3...点
         Dim houkou1 As Single, houkou2 As Single
         Dim shuuryou As Single, kaishi As Single
-        Dim font1 As New Font("Times New Roman", 24)
+        Dim kigoFont As New Font("Times New Roman", 24)
         Dim kakudo As Single
         Dim AjustX As Integer, AjustY As Integer
         houkou1 = Atan2(y1 - y2, x1 - x2) * 180 / PI
@@ -535,8 +535,8 @@ Partial Public Class Form31
         AjustX = x2 - 20 * Cos(((kaishi + shuuryou) / 2 / 180) * PI)
         AjustY = y2 - 20 * Sin(((kaishi + shuuryou) / 2 / 180) * PI)
         '記号書き込み
-        g2.DrawString(st, font1, Brushes.Black, AjustX - 15, AjustY - 15)
-        font1.Dispose()
+        g2.DrawString(st, kigoFont, Brushes.Black, AjustX - 15, AjustY - 15)
+        kigoFont.Dispose()
         Return Math.Round(Math.Abs(kakudo))
 
     End Function

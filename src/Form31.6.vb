@@ -423,9 +423,9 @@ Partial Public Class Form31
         Dim p3 As Integer
         Dim sto As String
         Dim joug As Integer
-        Dim pen1 As New Pen(Color.Black, 2)
-        Dim font1 As New Font("ＭＳ Ｐゴシック", 18)
-        Dim font2 As New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As New Pen(Color.Black, 2)
+        Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
+        Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
         joug = 40
         ' Directions are taken in screen coordinates with y pointing down, so they run clockwise,
         ' like the start and sweep angles of Graphics.DrawArc.
@@ -459,13 +459,13 @@ Partial Public Class Form31
                     Select Case Math.Abs(kakudo)
                         Case <= 30
                             joug = joug * 4 / 3
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case 30 To 50
                             joug = joug - 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case >= 50
                             joug = joug * 3 / 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                     End Select
                 Case 1
                     '記号+度数表記 
@@ -482,8 +482,8 @@ Partial Public Class Form31
                         yp4 = y2 + joug * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
                         yp5 = x2 + joug * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         yp6 = y2 + joug * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
-                        g.DrawLine(pen1, yp1, yp2, yp3, yp4)
-                        g.DrawLine(pen1, yp5, yp6, yp3, yp4)
+                        g.DrawLine(arcPen, yp1, yp2, yp3, yp4)
+                        g.DrawLine(arcPen, yp5, yp6, yp3, yp4)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case <= 30
@@ -493,14 +493,14 @@ Partial Public Class Form31
                                 Else
                                     p3 = joug + 20
                                 End If
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             Case 30 To 50
                                 joug = joug - 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                             Case >= 50
                                 joug = joug * 3 / 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                         End Select
                         ' The label goes on the bisector kaishi + kakudo/2 at distance p3 from the
@@ -508,7 +508,7 @@ Partial Public Class Form31
                         ' sits near that point.
                         yp1 = x2 + p3 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                         yp2 = y2 + p3 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                        g.DrawString(sto + "°", font1, Brushes.Black, yp1 - 15, yp2 - 9)
+                        g.DrawString(sto + "°", labelFont, Brushes.Black, yp1 - 15, yp2 - 9)
                     End If
                 Case 2
                     '文字+度数表記
@@ -523,8 +523,8 @@ Partial Public Class Form31
                         yp4 = y2 + joug * 1.42 * Math.Sin((kaishi + 45) / 180 * Math.PI)
                         yp5 = x2 + joug * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         yp6 = y2 + joug * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
-                        g.DrawLine(pen1, yp1, yp2, yp3, yp4)
-                        g.DrawLine(pen1, yp5, yp6, yp3, yp4)
+                        g.DrawLine(arcPen, yp1, yp2, yp3, yp4)
+                        g.DrawLine(arcPen, yp5, yp6, yp3, yp4)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case <= 30
@@ -534,19 +534,19 @@ Partial Public Class Form31
                                 Else
                                     p3 = joug + 20
                                 End If
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             Case 30 To 50
                                 joug = joug - 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                             Case >= 50
                                 joug = joug * 3 / 5
-                                g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                                 p3 = joug + 20
                         End Select
                         yp1 = x2 + p3 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                         yp2 = y2 + p3 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                        g.DrawString(sto, font1, Brushes.Black, yp1 - 15, yp2 - 9)
+                        g.DrawString(sto, labelFont, Brushes.Black, yp1 - 15, yp2 - 9)
                     End If
                 Case 3
                     Select Case Math.Abs(kakudo)
@@ -557,25 +557,25 @@ Partial Public Class Form31
                             Else
                                 p3 = joug + 20
                             End If
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                         Case 30 To 50
                             joug = joug - 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             p3 = joug + 20
                         Case >= 50
                             joug = joug * 3 / 5
-                            g.DrawArc(pen1, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - joug, y2 - joug, joug * 2, joug * 2, kaishi, kakudo)
                             p3 = joug + 20
                     End Select
                     sto = st
                     yp1 = x2 + (p3 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                     yp2 = y2 + (p3 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                    g.DrawString(sto, font2, Brushes.Black, yp1 - 10, yp2 - 20)
+                    g.DrawString(sto, italicFont, Brushes.Black, yp1 - 10, yp2 - 20)
             End Select
         End If
-        pen1.Dispose()
-        font1.Dispose()
-        font2.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
+        italicFont.Dispose()
         ' Math.Round rounds halves to even, so 44.5 degrees returns 44.
         Return Math.Round(Math.Abs(kakudo))
     End Function

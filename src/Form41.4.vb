@@ -507,9 +507,9 @@ Partial Public Class Form41
     ''' </summary>
     Function Kakudeg(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal kei As Boolean) As Integer
 
-        Dim myPen As New Pen(Color.Black, 2)
-        Dim fnt18 As New Font("ＭＳ Ｐゴシック", 18)
-        Dim kk As New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As New Pen(Color.Black, 2)
+        Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
+        Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
         Dim houkou1, houkou2 As Single
         Dim kakudo, kaishi, yy1, shuuryou As Single
         Dim st1 As String
@@ -553,13 +553,13 @@ Partial Public Class Form41
                     Select Case Math.Abs(kakudo)
                         Case Is <= 30
                             hankei = hankei * 4 / 3
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case 30 To 50
                             hankei = hankei - 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case Is >= 50
                             hankei = hankei * 3 / 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                     End Select
                 Case Is = 1
                     st1 = Math.Round(Math.Abs(kakudo)).ToString()
@@ -575,8 +575,8 @@ Partial Public Class Form41
                         kx2 = CInt(x2 + hankei * Math.Cos((kaishi + kakudo) / 180 * Math.PI))
                         ky2 = CInt(y2 + hankei * Math.Sin((kaishi + kakudo) / 180 * Math.PI))
 
-                        g.DrawLine(myPen, xx, yyy, kx1, ky1)
-                        g.DrawLine(myPen, kx2, ky2, kx1, ky1)
+                        g.DrawLine(arcPen, xx, yyy, kx1, ky1)
+                        g.DrawLine(arcPen, kx2, ky2, kx1, ky1)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case Is <= 30
@@ -584,14 +584,14 @@ Partial Public Class Form41
                                 ' For a narrow angle the label is placed 40 pixels beyond the arc
                                 ' instead of 20, so it clears both sides.
                                 If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             Case 30 To 50
                                 hankei = hankei - 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                             Case Is >= 50
                                 hankei = hankei * 3 / 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                         End Select
 
@@ -600,7 +600,7 @@ Partial Public Class Form41
 
                         ' The -15 and -9 offsets roughly centre the 18-point text on the point
                         ' along the bisector.
-                        g.DrawString(st1 & "°", fnt18, Brushes.Black, xx - 15, yyy - 9)
+                        g.DrawString(st1 & "°", labelFont, Brushes.Black, xx - 15, yyy - 9)
 
                     End If
 
@@ -617,28 +617,28 @@ Partial Public Class Form41
                         kx2 = CInt(x2 + hankei * Math.Cos((kaishi + kakudo) / 180 * Math.PI))
                         ky2 = CInt(y2 + hankei * Math.Sin((kaishi + kakudo) / 180 * Math.PI))
 
-                        g.DrawLine(myPen, xx, yyy, kx1, ky1)
-                        g.DrawLine(myPen, kx2, ky2, kx1, ky1)
+                        g.DrawLine(arcPen, xx, yyy, kx1, ky1)
+                        g.DrawLine(arcPen, kx2, ky2, kx1, ky1)
                     Else
                         Select Case Math.Abs(kakudo)
                             Case Is <= 30
                                 hankei = hankei * 4 / 3
                                 If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             Case 30 To 50
                                 hankei = hankei - 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                             Case Is >= 50
                                 hankei = hankei * 3 / 5
-                                g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                                 yy0 = hankei + 20
                         End Select
 
                         xx = CInt(x2 + yy0 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI))
                         yyy = CInt(y2 + yy0 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI))
 
-                        g.DrawString(st1, fnt18, Brushes.Black, xx - 15, yyy - 9)
+                        g.DrawString(st1, labelFont, Brushes.Black, xx - 15, yyy - 9)
 
                     End If
                 Case Is = 3
@@ -646,26 +646,26 @@ Partial Public Class Form41
                         Case Is <= 30
                             hankei = hankei * 4 / 3
                             If Math.Abs(kakudo) < 20 Then yy0 = hankei + 40 Else yy0 = hankei + 20
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                         Case 30 To 50
                             hankei = hankei - 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             yy0 = hankei + 20
                         Case Is >= 50
                             hankei = hankei * 3 / 5
-                            g.DrawArc(myPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - hankei, y2 - hankei, hankei * 2, hankei * 2, kaishi, kakudo)
                             yy0 = hankei + 20
                     End Select
                     st1 = st
                     xx = CInt(x2 + (yy0 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI))
                     yyy = CInt(y2 + (yy0 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI))
-                    g.DrawString(st1, kk, Brushes.Black, xx - 10, yyy - 20)
+                    g.DrawString(st1, italicFont, Brushes.Black, xx - 10, yyy - 20)
             End Select
 
         End If
-        myPen.Dispose()
-        fnt18.Dispose()
-        kk.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
+        italicFont.Dispose()
         ' Math.Round rounds halves to even: 44.5 becomes 44 and 45.5 becomes 46.
         k = Math.Round(Math.Abs(kakudo))
         Return CInt(k)

@@ -557,9 +557,9 @@ Partial Public Class Form51
         '3:両方
 
         Dim x, y, kakudo, shuuryou, kaishi, houkou1, houkou2 As Single
-        Dim hoso As New Pen(Color.Black, 2)
-        Dim f As New Font("ＭＳ Ｐゴシック", 18)
-        Dim myFont As New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As New Pen(Color.Black, 2)
+        Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
+        Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
         Dim c As String
         Dim o1, o2, o3, o4, r1, r2 As Integer
         Dim r As Integer = 40
@@ -608,13 +608,13 @@ Partial Public Class Form51
                     Select Case CSng(Abs(kakudo))
                         Case Is <= 30
                             r = r * 4 / 3
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case 30 To 50
                             r = r - 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case Is >= 50
                             r = r * 3 / 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                     End Select
 
                 Case Is = 1      '線で表示
@@ -635,8 +635,8 @@ Partial Public Class Form51
                         r1 = x2 + r * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         r2 = y2 + r * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
 
-                        g.DrawLine(hoso, o1, o2, o3, o4)
-                        g.DrawLine(hoso, r1, r2, o3, o4)
+                        g.DrawLine(arcPen, o1, o2, o3, o4)
+                        g.DrawLine(arcPen, r1, r2, o3, o4)
 
 
                     Else
@@ -652,19 +652,19 @@ Partial Public Class Form51
                                 Else
                                     r1 = r + 20
                                 End If
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             Case 30 To 50
                                 r = r - 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                             Case Is >= 50
                                 r = r * 3 / 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                         End Select
                         o1 = x2 + r1 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                         o2 = y2 + r1 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                        g.DrawString(c + "°", f, Brushes.Black, o1 - 15, o2 - 9)
+                        g.DrawString(c + "°", labelFont, Brushes.Black, o1 - 15, o2 - 9)
 
 
                     End If
@@ -685,8 +685,8 @@ Partial Public Class Form51
                         r1 = x2 + r * Math.Cos((kaishi + kakudo) / 180 * Math.PI)
                         r2 = y2 + r * Math.Sin((kaishi + kakudo) / 180 * Math.PI)
 
-                        g.DrawLine(hoso, o1, o2, o3, o4)
-                        g.DrawLine(hoso, r1, r2, o3, o4)
+                        g.DrawLine(arcPen, o1, o2, o3, o4)
+                        g.DrawLine(arcPen, r1, r2, o3, o4)
 
 
                     Else
@@ -700,20 +700,20 @@ Partial Public Class Form51
                                 Else
                                     r1 = r + 20
                                 End If
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             Case 30 To 50
                                 r = r - 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                             Case Is >= 50
                                 r = r * 3 / 5
-                                g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                                g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                                 r1 = r + 20
                         End Select
 
                         o1 = x2 + r1 * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                         o2 = y2 + r1 * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                        g.DrawString(c, f, Brushes.Black, o1 - 15, o2 - 9)
+                        g.DrawString(c, labelFont, Brushes.Black, o1 - 15, o2 - 9)
 
                     End If
 
@@ -726,14 +726,14 @@ Partial Public Class Form51
                             Else
                                 r1 = r + 20
                             End If
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                         Case 30 To 50
                             r = r - 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             r1 = r + 20
                         Case Is >= 50
                             r = r * 3 / 5
-                            g.DrawArc(hoso, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
+                            g.DrawArc(arcPen, x2 - r, y2 - r, r * 2, r * 2, kaishi, kakudo)
                             r1 = r + 20
                     End Select
 
@@ -742,16 +742,16 @@ Partial Public Class Form51
                     c = st
                     o1 = x2 + (r1 - 5) * Math.Cos((kaishi + kakudo / 2) / 180 * Math.PI)
                     o2 = y2 + (r1 - 5) * Math.Sin((kaishi + kakudo / 2) / 180 * Math.PI)
-                    g.DrawString(c, myFont, Brushes.Black, o1 - 10, o2 - 20)
+                    g.DrawString(c, italicFont, Brushes.Black, o1 - 10, o2 - 20)
 
             End Select
         End If
 
 
-        hoso.Dispose()
-        f.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
 
-        myFont.Dispose()
+        italicFont.Dispose()
         Return CInt(Abs(kakudo)) '角度を返す
     End Function
 

@@ -59,9 +59,9 @@ Module Zukei
         Dim stx, sty, xx, yy, xxx, xxxx, numx, numy, gao, mas As Integer
         Dim scst As String
 
-        Dim p As Pen = New Pen(Color.Black, 2)
-        Dim f As Font = New Font("ＭＳ Ｐゴシック", size)
-        Dim f2 As Font = New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As Pen = New Pen(Color.Black, 2)
+        Dim labelFont As Font = New Font("ＭＳ Ｐゴシック", size)
+        Dim italicFont As Font = New Font("times New Roman", 24, FontStyle.Italic)
 
         ' Up to size 20 the radius and text offsets are fixed; above it they grow with the font,
         ' e.g. size 24 gives radius 46, mas 12, gao 21.
@@ -108,13 +108,13 @@ Module Zukei
                     Select Case System.Math.Abs(kakudo)
                         Case Is <= 30
                             numy = CInt(numy * 4 / 3)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case 30 To 50
                             numy = numy - 5
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case Is >= 50
                             numy = CInt(numy * 3 / 5)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                     End Select
                 Case 1
                     scst = System.Math.Round(System.Math.Abs(kakudo)).ToString
@@ -130,8 +130,8 @@ Module Zukei
                         ' next line still reads the old radius.
                         numx = CInt(x2 + numy * System.Math.Cos((kaishi + kakudo) / 180 * System.Math.PI))
                         numy = CInt(y2 + numy * System.Math.Sin((kaishi + kakudo) / 180 * System.Math.PI))
-                        g2.DrawLine(p, xx, yy, xxx, xxxx)
-                        g2.DrawLine(p, numx, numy, xxx, xxxx)
+                        g2.DrawLine(arcPen, xx, yy, xxx, xxxx)
+                        g2.DrawLine(arcPen, numx, numy, xxx, xxxx)
 
                     Else
                         Select Case System.Math.Abs(kakudo)
@@ -142,14 +142,14 @@ Module Zukei
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
                                 End If
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             Case 30 To 50
                                 numy = numy - 5
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                             Case Is >= 50
                                 numy = CInt(numy * 3 / 5)
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                         End Select
 
@@ -157,7 +157,7 @@ Module Zukei
                         ' back by about half the text box.
                         stx = CInt(x2 + numx * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                         sty = CInt(y2 + numx * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
-                        g2.DrawString(scst + "°", f, Brushes.Black, stx - gao, sty - mas)
+                        g2.DrawString(scst + "°", labelFont, Brushes.Black, stx - gao, sty - mas)
                     End If
                 Case 2
                     scst = st
@@ -169,8 +169,8 @@ Module Zukei
                         xxxx = CInt(y2 + numy * 1.42 * System.Math.Sin((kaishi + 45) / 180 * System.Math.PI))
                         numx = CInt(x2 + numy * System.Math.Cos((kaishi + kakudo) / 180 * System.Math.PI))
                         numy = CInt(y2 + numy * System.Math.Sin((kaishi + kakudo) / 180 * System.Math.PI))
-                        g2.DrawLine(p, xx, yy, xxx, xxxx)
-                        g2.DrawLine(p, numx, numy, xxx, xxxx)
+                        g2.DrawLine(arcPen, xx, yy, xxx, xxxx)
+                        g2.DrawLine(arcPen, numx, numy, xxx, xxxx)
 
                     Else        '90度でない場合（数値記入）
                         Select Case System.Math.Abs(kakudo)
@@ -181,20 +181,20 @@ Module Zukei
                                 Else
                                     numx = numy + 20 + (size - 18) * 2
                                 End If
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             Case 30 To 50
                                 numy = numy - 5
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                             Case Is >= 50
                                 numy = CInt(numy * 3 / 5)
-                                g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                                g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                                 numx = numy + 20 + (size - 18) * 2
                         End Select
 
                         stx = CInt(x2 + numx * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                         sty = CInt(y2 + numx * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
-                        g2.DrawString(scst, f, Brushes.Black, stx - gao, sty - mas)
+                        g2.DrawString(scst, labelFont, Brushes.Black, stx - gao, sty - mas)
                     End If
                 Case 3
                     Select Case System.Math.Abs(kakudo)
@@ -205,26 +205,26 @@ Module Zukei
                             Else
                                 numx = numy + 20
                             End If
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                         Case 30 To 50
                             numy = numy - 5
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             numx = numy + 20
                         Case Is >= 50
                             numy = CInt(numy * 3 / 5)
-                            g2.DrawArc(p, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
+                            g2.DrawArc(arcPen, x2 - numy, y2 - numy, numy * 2, numy * 2, kaishi, kakudo)
                             numx = numy + 20
                     End Select
                     scst = st
                     stx = CInt(x2 + (numx - 5) * System.Math.Cos((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
                     sty = CInt(y2 + (numx - 5) * System.Math.Sin((kaishi + (kakudo / 2)) / 180 * System.Math.PI))
-                    g2.DrawString(scst, f2, Brushes.Black, stx - 10, sty - 20)
+                    g2.DrawString(scst, italicFont, Brushes.Black, stx - 10, sty - 20)
             End Select
         End If
 
-        p.Dispose()
-        f.Dispose()
-        f2.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
+        italicFont.Dispose()
         ' Returned whether or not anything was drawn, so kei False serves as a pure measurement.
         Return CInt(System.Math.Round(System.Math.Abs(kakudo)))
     End Function
@@ -810,9 +810,9 @@ Module Zukei
         Dim kakukei As Integer
         Dim kx1, ky1, kx2, ky2, kx3, ky3 As Integer
         Dim X11, Y11, sen, haba, speace, tspeace As Integer
-        Dim pen As Pen = New Pen(Color.Black, 2)
-        Dim fon As Font = New Font("ＭＳ Ｐゴシック", size)
-        Dim fon2 As Font = New Font("times New Roman", 24, FontStyle.Italic)
+        Dim arcPen As Pen = New Pen(Color.Black, 2)
+        Dim labelFont As Font = New Font("ＭＳ Ｐゴシック", size)
+        Dim italicFont As Font = New Font("times New Roman", 24, FontStyle.Italic)
         Dim kankakuy, kankakux As Integer
 
         ' Size 24 gives arc radius 46 and text offsets 21 and 12.
@@ -863,13 +863,13 @@ Module Zukei
 
                         Case Is <= 30 '30度以内
                             sen = CInt(sen * 4 / 3)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case 30 To 50 '30～50度
                             sen = sen - 5
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                     End Select
 
                 Case 1
@@ -888,8 +888,8 @@ Module Zukei
                         ky2 = CInt(y2 + sen * Sin((kaishi + kakudo) / 180 * Math.PI))
 
 
-                        g22.DrawLine(pen, X11, Y11, kx1, ky1)
-                        g22.DrawLine(pen, kx2, ky2, kx1, ky1)
+                        g22.DrawLine(arcPen, X11, Y11, kx1, ky1)
+                        g22.DrawLine(arcPen, kx2, ky2, kx1, ky1)
                     Else
                         Select Case Abs(kakudo)
                             Case Is <= 30 '30度以内
@@ -899,14 +899,14 @@ Module Zukei
                                 Else
                                     haba = sen + 20 + (size - 18) * 2
                                 End If
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             Case 30 To 50 '30～50度
                                 sen = sen - 5
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                             Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                         End Select
                         ' The label sits on the bisector, haba from the vertex. Subtracting
@@ -914,7 +914,7 @@ Module Zukei
                         ' that point.
                         X11 = CInt(x2 + haba * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
                         Y11 = CInt(y2 + haba * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
-                        g22.DrawString(tate + "°", fon, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
+                        g22.DrawString(tate + "°", labelFont, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
                     End If
 
                 Case 2
@@ -928,8 +928,8 @@ Module Zukei
                         ky1 = CInt(y2 + sen * 1.42 * Sin((kaishi + 45) / 180 * Math.PI))
                         kx2 = CInt(x2 + sen * Cos((kaishi + kakudo) / 180 * Math.PI))
                         ky2 = CInt(y2 + sen * Sin((kaishi + kakudo) / 180 * Math.PI))
-                        g22.DrawLine(pen, X11, Y11, kx1, ky1)
-                        g22.DrawLine(pen, kx2, ky2, kx1, ky1)
+                        g22.DrawLine(arcPen, X11, Y11, kx1, ky1)
+                        g22.DrawLine(arcPen, kx2, ky2, kx1, ky1)
 
                     Else
                         Select Case Abs(kakudo)
@@ -940,19 +940,19 @@ Module Zukei
                                 Else
                                     haba = sen + 20 + (size - 18) * 2
                                 End If
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             Case 30 To 50 '30～50度
                                 sen = sen - 5
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                             Case Is >= 50 '50度～
                                 sen = CInt(sen * 3 / 5)
-                                g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                                g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                                 haba = sen + 20 + (size - 18) * 2
                         End Select
                         X11 = CInt(x2 + haba * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
                         Y11 = CInt(y2 + haba * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
-                        g22.DrawString(tate, fon, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
+                        g22.DrawString(tate, labelFont, Brushes.Black, X11 - kankakux, Y11 - kankakuy)
                     End If
                 Case 3
                     Select Case Abs(kakudo)
@@ -963,27 +963,27 @@ Module Zukei
                             Else
                                 haba = sen + 20
                             End If
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                         Case 30 To 50 '30～50度
                             sen = sen - 5
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             haba = sen + 20
                         Case Is >= 50 '50度～
                             sen = CInt(sen * 3 / 5)
-                            g22.DrawArc(pen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
+                            g22.DrawArc(arcPen, x2 - sen, y2 - sen, sen * 2, sen * 2, kaishi, kakudo)
                             haba = sen + 20
                     End Select
                     tate = st
                     X11 = CInt(x2 + (haba - 5) * Cos((kaishi + kakudo / 2) / 180 * Math.PI))
 
                     Y11 = CInt(y2 + (haba - 5) * Sin((kaishi + kakudo / 2) / 180 * Math.PI))
-                    g22.DrawString(tate, fon2, Brushes.Black, X11 - 10, Y11 - 20)
+                    g22.DrawString(tate, italicFont, Brushes.Black, X11 - 10, Y11 - 20)
 
             End Select
         End If
-        pen.Dispose()
-        fon.Dispose()
-        fon2.Dispose()
+        arcPen.Dispose()
+        labelFont.Dispose()
+        italicFont.Dispose()
 
         Return CInt(Round(Abs(kakudo)))
 
@@ -998,7 +998,7 @@ Module Zukei
         Dim kakukei As Integer
         Dim X11, Y11 As Integer
 
-        Dim fon As Font = New Font("Times New Roman", 24)
+        Dim kigoFont As Font = New Font("Times New Roman", 24)
 
 
         houkou1 = CSng(Atan2((y1 - y2), (x1 - x2)) * 180 / PI)
@@ -1024,8 +1024,8 @@ Module Zukei
 
         X11 = CInt(x2 - 20 * Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
         Y11 = CInt(y2 - 20 * Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
-        g22.DrawString(st, fon, Brushes.Black, X11 - 15, Y11 - 15)
-        fon.Dispose()
+        g22.DrawString(st, kigoFont, Brushes.Black, X11 - 15, Y11 - 15)
+        kigoFont.Dispose()
 
         Return CInt(Round(Abs(kakudo)))
 
@@ -1040,7 +1040,7 @@ Module Zukei
         Dim tyn As Integer
         Dim kaishi As Single  '一番小さい角度
         Dim shuuryou As Single  '一番大きい角度
-        Dim mystr24 As New System.Drawing.Font("Times New Roman", 24)
+        Dim kigoFont As New System.Drawing.Font("Times New Roman", 24)
 
         'ついか
         'x2を中心として後は俺がプラス
@@ -1070,8 +1070,8 @@ Module Zukei
         tyn = CInt(y2 - 20 * Math.Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
         ' DrawString places the text's top-left corner, so the 15 px shift moves the text back
         ' over the computed point.
-        g2.DrawString(st, mystr24, Brushes.Black, txn - 15, tyn - 15)
-        mystr24.Dispose()
+        g2.DrawString(st, kigoFont, Brushes.Black, txn - 15, tyn - 15)
+        kigoFont.Dispose()
 
         Return CInt(Math.Round(Math.Abs(kakudo)))
     End Function
