@@ -510,7 +510,7 @@ Partial Public Class Form31
         Dim shuuryou As Single, kaishi As Single
         Dim kigoFont As New Font("Times New Roman", 24)
         Dim kakudo As Single
-        Dim AjustX As Integer, AjustY As Integer
+        Dim labelX As Integer, labelY As Integer
         houkou1 = Atan2(y1 - y2, x1 - x2) * 180 / PI
         houkou2 = Atan2(y3 - y2, x3 - x2) * 180 / PI
 
@@ -532,10 +532,10 @@ Partial Public Class Form31
             kakudo = houkou2 - houkou1
         End If
         '位置取得
-        AjustX = x2 - 20 * Cos(((kaishi + shuuryou) / 2 / 180) * PI)
-        AjustY = y2 - 20 * Sin(((kaishi + shuuryou) / 2 / 180) * PI)
+        labelX = x2 - 20 * Cos(((kaishi + shuuryou) / 2 / 180) * PI)
+        labelY = y2 - 20 * Sin(((kaishi + shuuryou) / 2 / 180) * PI)
         '記号書き込み
-        g2.DrawString(st, kigoFont, Brushes.Black, AjustX - 15, AjustY - 15)
+        g2.DrawString(st, kigoFont, Brushes.Black, labelX - 15, labelY - 15)
         kigoFont.Dispose()
         Return Math.Round(Math.Abs(kakudo))
 

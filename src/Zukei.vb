@@ -996,7 +996,7 @@ Module Zukei
         Dim kakudo, houkou1, houkou2, kaishi, shuuryou As Single
         Dim tate As String
         Dim kakukei As Integer
-        Dim X11, Y11 As Integer
+        Dim labelX, labelY As Integer
 
         Dim kigoFont As Font = New Font("Times New Roman", 24)
 
@@ -1022,9 +1022,9 @@ Module Zukei
             shuuryou = houkou2
         End If
 
-        X11 = CInt(x2 - 20 * Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
-        Y11 = CInt(y2 - 20 * Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
-        g22.DrawString(st, kigoFont, Brushes.Black, X11 - 15, Y11 - 15)
+        labelX = CInt(x2 - 20 * Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        labelY = CInt(y2 - 20 * Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        g22.DrawString(st, kigoFont, Brushes.Black, labelX - 15, labelY - 15)
         kigoFont.Dispose()
 
         Return CInt(Round(Abs(kakudo)))
@@ -1036,8 +1036,8 @@ Module Zukei
         Dim kakudo As Single
         Dim houkou1 As Single '回転角度
         Dim houkou2 As Single '回転角度
-        Dim txn As Integer
-        Dim tyn As Integer
+        Dim labelX As Integer
+        Dim labelY As Integer
         Dim kaishi As Single  '一番小さい角度
         Dim shuuryou As Single  '一番大きい角度
         Dim kigoFont As New System.Drawing.Font("Times New Roman", 24)
@@ -1066,11 +1066,11 @@ Module Zukei
         End If
         '一番内角座標
         '60(20,-40)  
-        txn = CInt(x2 - 20 * Math.Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
-        tyn = CInt(y2 - 20 * Math.Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        labelX = CInt(x2 - 20 * Math.Cos((kaishi + shuuryou) / 2 / 180 * Math.PI))
+        labelY = CInt(y2 - 20 * Math.Sin((kaishi + shuuryou) / 2 / 180 * Math.PI))
         ' DrawString places the text's top-left corner, so the 15 px shift moves the text back
         ' over the computed point.
-        g2.DrawString(st, kigoFont, Brushes.Black, txn - 15, tyn - 15)
+        g2.DrawString(st, kigoFont, Brushes.Black, labelX - 15, labelY - 15)
         kigoFont.Dispose()
 
         Return CInt(Math.Round(Math.Abs(kakudo)))
