@@ -3,8 +3,8 @@ Partial Public Class Form21
     Dim g3 As Graphics
     Sub Gyou23(ByVal xx As Integer, ByVal yy As Integer, ByVal st As String, ByVal su As Integer)
         'データグリッド一列の中で折り返す（＊でなし、改行変更あり）
-        Dim a, x, xb, xs, xs2, ixm, c, lx, ly, cx, h As Integer
-        Dim ss, ssl, sss, sbk As String
+        Dim a, x, ixm, cx, h As Integer
+        Dim ssl, sss, sbk As String
         ' This is a scratch bitmap reused for every bracket. Each bracket branch clears it to
         ' white before drawing its glyph.
         Dim bm1 As New Bitmap(50, 100)

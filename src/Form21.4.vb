@@ -24,7 +24,7 @@ Partial Public Class Form21
                              bai As Integer, nh1 As Integer, nh2 As Integer, nh3 As Integer, sen As String, an As Integer, kai As Boolean) As Integer()
 
         '画面の中央にズームアップ（Ｘ、Ｙ座標を外接した四角の中央に移動）
-        Dim x1, x2, x3, y1, y2, y3, mm, nn, i1, i2, ki, kasan1, kasan2 As Integer
+        Dim x1, x2, x3, y1, y2, y3, i1, i2, ki As Integer
         '最小値、最大値の座標
         Dim p1, p2, q1, q2, kagk(3), okr(4) As Integer
 
@@ -58,7 +58,7 @@ Partial Public Class Form21
         y3 = ki + y3 - (i2 + q2)
 
         'カードなので傾けるだけに変更する
-        Dim an3, okx1, okx2, okx3, oky1, oky2, oky3 As Integer
+        Dim okx1, okx2, okx3, oky1, oky2, oky3 As Integer
         Dim rotate(6) As Integer
         ki = 300
 
@@ -254,7 +254,7 @@ Partial Public Class Form21
                             bai As Integer, nh1 As Integer, nh2 As Integer, nh3 As Integer, sen As String, an As Integer, kai As Boolean) As Integer()
 
         '画面の中央にズームアップ（Ｘ、Ｙ座標を外接した四角の中央に移動）
-        Dim x1, x2, x3, y1, y2, y3, mm, nn, i1, i2, ki, kasan1, kasan2 As Integer
+        Dim x1, x2, x3, y1, y2, y3, i1, i2, ki As Integer
         '最小値、最大値の座標
         Dim p1, p2, q1, q2, kagk(3), okr(4) As Integer
 
@@ -285,7 +285,7 @@ Partial Public Class Form21
         y3 = ki + y3 - (i2 + q2)
 
         'カードなので傾けるだけに変更する
-        Dim an3, okx1, okx2, okx3, oky1, oky2, oky3 As Integer
+        Dim okx1, okx2, okx3, oky1, oky2, oky3 As Integer
         Dim rotate(6) As Integer
         ki = 300
 
@@ -375,7 +375,7 @@ Partial Public Class Form21
         ' Slots 1 and 2 hold the first crossing (x, y) and slots 3 and 4 the second, rounded to
         ' Integer. Slot 0 is unused, and the first point always takes the plus root.
         Dim haku(4) As Integer
-        Dim u, t, rr, ax, bx, cy, ay, by As Single
+        Dim u, t, rr, ax, bx, cy, ay As Single
         '2つの円の半径,中心のＸＹ座標がわかっているとき、二つの交点を求める
         If x0 = x1 Then
             ' Example: centres (0,0) and (0,8), both radius 5, give u = 64, y = 64/16 = 4 and half
@@ -433,8 +433,8 @@ Partial Public Class Form21
         Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
         Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
 
-        Dim houkou1, houkou2, kyori, shitenddy, kaishi, shuuryou, kakudo As Single
-        Dim sx, sy, ax, ay, c2 As Integer
+        Dim houkou1, houkou2, kaishi, shuuryou, kakudo As Single
+        Dim ax, ay, c2 As Integer
         Dim tbai, bai As Integer
         tbai = 1
         kaishi = 0
@@ -489,7 +489,7 @@ Partial Public Class Form21
                     End Select
                 Case 1 '大きさを記述（文字列を90のときは斜辺とする）
                     st = Math.Round(Math.Abs(kakudo)).ToString 'Math　Math.Abs(int)の整数を表示するとき
-                    Dim c0, bx, by, ex, ey As Integer
+                    Dim bx, by, ex, ey As Integer
                     ' The rounded text "90" selects the square corner mark. 1.42 is close to the
                     ' square root of 2, so with bai = 20 the corner lies about 28 pixels out along
                     ' kaishi + 45, and the two strokes close a 20-pixel square.
@@ -529,7 +529,7 @@ Partial Public Class Form21
                         g.DrawString(st & "°", labelFont, Brushes.Black, ax - 15, ay - 9)
                     End If
                 Case 2 '大きさを記述（与えられた文字列のまま書く）
-                    Dim c0, bx, by, ex, ey As Integer
+                    Dim bx, by, ex, ey As Integer
                     ' Here the mark is chosen only when the given text is exactly "90"; "90°" gets
                     ' an arc and its text instead.
                     If st = "90" Then

@@ -19,14 +19,14 @@ Partial Public Class Form31
     ''' shortened.
     ''' </summary>
     Public Sub Gyou2(ByVal xx As Integer, ByVal yy As Integer, ByVal st As String, ByVal su As Integer)
-        Dim st2, s, t, u, v As String
-        Dim i, j, bouOwari, bunsiX, ruutoHaba, x, y, zz, h As Integer
+        Dim st2, s, t, v As String
+        Dim j, bouOwari, bunsiX, ruutoHaba, x, y, zz, h As Integer
         Dim b1 As Boolean
         Dim a, bunboZure As Integer
         ' This scratch bitmap holds the tall brackets and is reused on every bracket marker.
         Dim bit As Bitmap = New Bitmap(50, 100)
         Dim g2 As Graphics = Graphics.FromImage(bit)
-        Dim x3, bunsiOwari, y2, kk2 As Integer
+        Dim x3, bunsiOwari, kk2 As Integer
         b1 = False
         y = 40
         ' Numerators and raised digits are drawn 12 pixels above the row, so starting the row 12

@@ -21,11 +21,9 @@ Partial Public Class Form31
         Dim kyori(3) As Integer
         Dim x1, x2, x3, y1, y2, y3 As Integer
         Dim ke As Integer
-        Dim x, y, max_x, min_x, max_y, min_y, center_x, center_y As Integer
+        Dim max_x, min_x, max_y, min_y, center_x, center_y As Integer
         Dim tate As Integer
         Dim x11, y11, x22, y22, x33, y33 As Integer ' 補正後
-        Dim haba, strha As Integer
-        Dim tx, ty As Integer
 
         Dim senhombun As String
 

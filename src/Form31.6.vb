@@ -419,7 +419,6 @@ Partial Public Class Form31
         Dim yp4 As Integer
         Dim yp5 As Integer
         Dim yp6 As Integer
-        Dim yp7 As Integer
         Dim p3 As Integer
         Dim sto As String
         Dim joug As Integer

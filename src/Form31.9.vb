@@ -243,7 +243,7 @@ Partial Public Class Form31
         ' kakudo is 15 to 34 (upper bound excluded). The starting square 175–425 has its centre at
         ' (300, 300), the point passed to Turn.
         Dim kakudo As Integer = rnd.Next(15, 35)
-        Dim i, j, k, l, m As Integer
+        Dim i, l, m As Integer
         For i = 1 To 4
             pos = Turn(300, 300, 0, x(i), y(i), 0, 0, 0, -1 * kakudo)
             x(i) = pos(1)
@@ -403,7 +403,7 @@ Partial Public Class Form31
         x(4) = 425
         y(4) = 175
         Dim kakudo As Integer = rnd.Next(15, 35)
-        Dim i, j, k, l, m As Integer
+        Dim i, l, m As Integer
         For i = 1 To 4
             pos = Turn(300, 300, 0, x(i), y(i), 0, 0, 0, -1 * kakudo)
             x(i) = pos(1)

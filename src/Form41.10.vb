@@ -62,7 +62,7 @@ Partial Public Class Form41
         Dim mon(20) As String
 
         monnum = 12
-        Dim x(), y(), orgx, orgy, r, kaku(), eki(), i, n As Integer
+        Dim x(), y(), orgx, orgy, r, kaku(), eki(), i As Integer
         ReDim kaku(5), eki(2)
 
         g.FillRectangle(Brushes.White, 0, 0, 1300, 600)
@@ -223,7 +223,7 @@ Partial Public Class Form41
         Call mon1()
     End Sub
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
-        Dim z, k, ii As Integer
+        Dim z, k As Integer
         z = miti(16)
         If z = 2 Then
             For k = 1 To 14

@@ -556,7 +556,7 @@ Partial Public Class Form51
         '2:記号のみ
         '3:両方
 
-        Dim x, y, kakudo, shuuryou, kaishi, houkou1, houkou2 As Single
+        Dim kakudo, shuuryou, kaishi, houkou1, houkou2 As Single
         Dim arcPen As New Pen(Color.Black, 2)
         Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
         Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)

@@ -624,10 +624,10 @@ Module Zukei
     ''' </summary>
     Public Function SenNum2(ByVal g2 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal us As String, ByVal st As String, ByVal fs As String, ByVal size As Integer, ByVal bai As Integer, ByVal write As Boolean) As Integer
         Dim deg1 As Single
-        Dim x, y, tx, ty, hankei, harf, tyouhou, keisuu, ke, hh As Integer
-        Dim tenx(3600), teny(3600), tpx(3600), tpy(3600), t1, t2, t3 As Integer
+        Dim x, y, tx, ty, hankei, harf, tyouhou, ke, hh As Integer
+        Dim tenx(3600), teny(3600), tpx(3600), tpy(3600), t1, t2 As Integer
         Dim tenkanri, tenkanri2 As Single
-        Dim wx1, wy1, wx2, wy2, wx3, wy3 As Single
+        Dim wx1, wy1, wx2, wy2 As Single
 
         Dim gothicFont As Font = New Font("MSゴシック", size)
         Dim timesFont As Font = New Font("Times New Roman", size, FontStyle.Italic)
@@ -637,7 +637,6 @@ Module Zukei
         Dim img, img2 As Bitmap
         Dim g, g3 As Graphics
         Dim Width2, Height2 As Integer
-        Dim seq_height, tate As Single
         Dim px1, py1, px2, py2, px3, py3 As Single
         Dim center_x, center_y As Integer
         Dim imgPos() As PointF
@@ -807,9 +806,8 @@ Module Zukei
     Public Function Kakudeg22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal hyouji As Integer, ByVal st As String, ByVal size As Integer, ByVal kei As Boolean) As Integer
         Dim kakudo, houkou1, houkou2, kaishi, shuuryou As Single
         Dim tate As String
-        Dim kakukei As Integer
-        Dim kx1, ky1, kx2, ky2, kx3, ky3 As Integer
-        Dim X11, Y11, sen, haba, speace, tspeace As Integer
+        Dim kx1, ky1, kx2, ky2 As Integer
+        Dim X11, Y11, sen, haba As Integer
         Dim arcPen As Pen = New Pen(Color.Black, 2)
         Dim labelFont As Font = New Font("ＭＳ Ｐゴシック", size)
         Dim italicFont As Font = New Font("times New Roman", 24, FontStyle.Italic)
@@ -994,8 +992,6 @@ Module Zukei
     ''' </summary>
     Public Function KakudegKigo22(ByVal g22 As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer, ByVal st As String) As Integer
         Dim kakudo, houkou1, houkou2, kaishi, shuuryou As Single
-        Dim tate As String
-        Dim kakukei As Integer
         Dim labelX, labelY As Integer
 
         Dim kigoFont As Font = New Font("Times New Roman", 24)
