@@ -466,7 +466,6 @@ Partial Public Class Form21
         If kakudo > 180 Then
             kakudo = 360 - kakudo
             kaishi = shuuryou - 360
-            shuuryou = kaishi
         End If
         ' With kei False nothing is drawn, and the call only measures the angle.
         If kei = True Then

@@ -412,7 +412,7 @@ Partial Public Class Form31
     ''' (x1,y1) and (x3,y3). Returns the angle in whole degrees, 0 to 180.
     ''' </summary>
     Function Kakudeg(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, x3 As Integer, y3 As Integer, hyouji As Integer, st As String, kei As Boolean) As Integer
-        Dim houkou1!, houkou2!, kakudo!, kaishi!, shuuryou!, kp2!
+        Dim houkou1!, houkou2!, kakudo!, kaishi!, shuuryou!
         Dim yp1 As Integer
         Dim yp2 As Integer
         Dim yp3 As Integer
@@ -446,7 +446,6 @@ Partial Public Class Form31
         If kakudo > 180 Then
             kakudo = 360 - kakudo
             kaishi = shuuryou - 360
-            shuuryou = kp2
         End If
         If kei = True Then
             sto = st

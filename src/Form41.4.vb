@@ -511,7 +511,7 @@ Partial Public Class Form41
         Dim labelFont As New Font("ＭＳ Ｐゴシック", 18)
         Dim italicFont As New Font("times New Roman", 24, FontStyle.Italic)
         Dim houkou1, houkou2 As Single
-        Dim kakudo, kaishi, yy1, shuuryou As Single
+        Dim kakudo, kaishi, shuuryou As Single
         Dim st1 As String
         Dim xx, yyy, yy0, hankei As Integer
         Dim kx1, ky1, kx2, ky2 As Integer
@@ -541,7 +541,7 @@ Partial Public Class Form41
         ' Everything after Then on this line runs only for a reflex result. The sweep becomes 360
         ' - kakudo and the arc starts at the larger direction minus 360. Example: directions 10 and
         ' 350 give kakudo 340, which becomes a 20° sweep starting at -10.
-        If kakudo > 180 Then kakudo = 360 - kakudo : kaishi = shuuryou - 360 : shuuryou = yy1
+        If kakudo > 180 Then kakudo = 360 - kakudo : kaishi = shuuryou - 360
         If kei = True Then
             st1 = st
             Select Case hyouji

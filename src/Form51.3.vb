@@ -588,7 +588,6 @@ Partial Public Class Form51
         If kakudo > 180 Then
             kakudo = 360 - kakudo
             kaishi = shuuryou - 360
-            shuuryou = kaishi
         End If
 
 
